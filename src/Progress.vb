@@ -24,7 +24,7 @@ Public Class Progress
     Public blAll As Boolean = False
     Public lstIndex As New ListBox
     Public lstELength As New ListBox
-    Private bl3 As Boolean = True
+    Public bl3 As Boolean = True
     Private Function round(ByVal lblText As String) As String
         If lblText.IndexOf(".") > -1 Then
             If lblText.Substring(0, 2) = "99" Then
@@ -89,6 +89,7 @@ Public Class Progress
     End Sub
     Private Sub HideWorker_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles HideWorker.DoWork
         blDone = False
+        Dim pw As String = Password
         If Password = "" Then
             pD.ShowDialog()
             pD.TextBox1.Focus()
@@ -98,6 +99,7 @@ Public Class Progress
                 Else
                     Password = ""
                 End If
+                pw = pD.TextBox1.Text
                 'hide
                 FileEnc.Eod(FilePath, FilePath & ".veil", FileEnc.CreateKey(pD.TextBox1.Text), FileEnc.CreateIV(pD.TextBox1.Text), FileEnc.CryptoAction.ActionEncrypt)
                 FilePath = FilePath & ".veil"
@@ -121,18 +123,18 @@ Public Class Progress
         Dim hBytes() As Byte = hbr.ReadBytes(CInt(hs.Length))
 
         Dim s As String = cs(hBytes)
-        If s.LastIndexOf("!@#$|+_-=\" & FilePath.Remove(0, FilePath.LastIndexOf("\") + 1)) > -1 And s.LastIndexOf("%^&*_+|-=\" & FilePath.Remove(0, FilePath.LastIndexOf("\") + 1)) > -1 Then
+        If s.LastIndexOf("!@#$|+_-=\" & FilePath.Remove(0, FilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)) > -1 And s.LastIndexOf("%^&*_+|-=\" & FilePath.Remove(0, FilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)) > -1 Then
             'file is existed, show error message and decrypt
             hs.Close()
             fs.Close()
-            FileEnc.Eod(FilePath, FilePath.Remove(FilePath.LastIndexOf("."), 5), FileEnc.CreateKey(Password), FileEnc.CreateIV(Password), FileEnc.CryptoAction.ActionDecrypt)
+            FileEnc.Eod(FilePath, FilePath.Remove(FilePath.LastIndexOf("."), 5), FileEnc.CreateKey(pw), FileEnc.CreateIV(pw), FileEnc.CryptoAction.ActionDecrypt)
             FilePath = FilePath.Remove(FilePath.LastIndexOf("."), 5)
             MessageBox.Show(FilePath & " is already existed in " & HostPath, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
 
         hs.Position = hs.Length
-        Dim byTitle() As Byte = System.Text.Encoding.Default.GetBytes("!@#$|+_-=\" & FilePath.Remove(0, FilePath.LastIndexOf("\") + 1))
+        Dim byTitle() As Byte = System.Text.Encoding.Default.GetBytes("!@#$|+_-=\" & FilePath.Remove(0, FilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1))
         hs.Write(byTitle, 0, byTitle.Length)
         hs.Position = hs.Length
         Dim c As UInt64 = 0
@@ -148,12 +150,12 @@ Public Class Progress
         Next
         Dim by As Byte() = System.Text.Encoding.Default.GetBytes("%^&*_+|-=\")
         hs.Write(by, 0, by.Length)
-        Dim abc As Byte() = System.Text.Encoding.Default.GetBytes(FilePath.Remove(0, FilePath.LastIndexOf("\") + 1) & "@$^*+_|\-=")
+        Dim abc As Byte() = System.Text.Encoding.Default.GetBytes(FilePath.Remove(0, FilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "@$^*+_|\-=")
         hs.Write(abc, 0, abc.Length)
         hs.Close()
         fs.Close()
         Veil.WriteRegH()
-        FileEnc.Eod(FilePath, FilePath.Remove(FilePath.LastIndexOf("."), 5), FileEnc.CreateKey(Password), FileEnc.CreateIV(Password), FileEnc.CryptoAction.ActionDecrypt)
+        FileEnc.Eod(FilePath, FilePath.Remove(FilePath.LastIndexOf("."), 5), FileEnc.CreateKey(pw), FileEnc.CreateIV(pw), FileEnc.CryptoAction.ActionDecrypt)
     End Sub
     Private Sub FolderHideWorker_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles FolderHideWorker.DoWork
         pD.ShowDialog()
@@ -166,7 +168,7 @@ Public Class Progress
             Dim files As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(FolderPath)
             Dim hs As New FileStream(FolderHostPath, FileMode.Open)
             hs.Position = hs.Length
-            Dim abx As Byte() = System.Text.Encoding.Default.GetBytes(")+^(&*$#!@" & FolderPath.Remove(0, FolderPath.LastIndexOf("\") + 1))
+            Dim abx As Byte() = System.Text.Encoding.Default.GetBytes(")+^(&*$#!@" & FolderPath.Remove(0, FolderPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1))
             hs.Write(abx, 0, abx.Length)
             hs.Position = hs.Length
             For Each fName As String In files
@@ -189,7 +191,7 @@ Public Class Progress
                 Dim fs As New FileStream(FolderFilePath, FileMode.Open)
                 Dim br As BinaryReader = New BinaryReader(fs)
                 Dim fBytes() As Byte = br.ReadBytes(CInt(fs.Length))
-                Dim bs As Byte() = System.Text.Encoding.Default.GetBytes("!@#$|+_-=1" & FolderFilePath.Remove(0, FolderFilePath.LastIndexOf("\") + 1))
+                Dim bs As Byte() = System.Text.Encoding.Default.GetBytes("!@#$|+_-=1" & FolderFilePath.Remove(0, FolderFilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1))
                 hs.Write(bs, 0, bs.Length)
                 hs.Position = hs.Length
                 Dim c As UInt64 = 0
@@ -205,7 +207,7 @@ Public Class Progress
                 Next
                 Dim by As Byte() = System.Text.Encoding.Default.GetBytes("%^&*_+|-=2")
                 hs.Write(by, 0, by.Length)
-                Dim abc As Byte() = System.Text.Encoding.Default.GetBytes(FolderFilePath.Remove(0, FolderFilePath.LastIndexOf("\") + 1) & "@$^*+_|\-3")
+                Dim abc As Byte() = System.Text.Encoding.Default.GetBytes(FolderFilePath.Remove(0, FolderFilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "@$^*+_|\-3")
                 hs.Write(abc, 0, abc.Length)
 
                 fs.Close()
@@ -214,7 +216,7 @@ Public Class Progress
             Next
             Dim by1x As Byte() = System.Text.Encoding.Default.GetBytes("+$@#^&*$(%")
             hs.Write(by1x, 0, by1x.Length)
-            Dim by2x As Byte() = System.Text.Encoding.Default.GetBytes(FolderPath.Remove(0, FolderPath.LastIndexOf("\") + 1) & "$%@^&*!)(^")
+            Dim by2x As Byte() = System.Text.Encoding.Default.GetBytes(FolderPath.Remove(0, FolderPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "$%@^&*!)(^")
             hs.Write(by2x, 0, by2x.Length)
 
             hs.Close()
@@ -271,7 +273,7 @@ Public Class Progress
                     Dim s1 As String = sx.Substring((sx.LastIndexOf("!@#$|+_-=1" & getname) + 10 + getname.Length), (sx.LastIndexOf("%^&*_+|-=2") - sx.LastIndexOf("!@#$|+_-=1" & getname) - 10 - getname.Length))
                     Dim s1Bytes() As Byte = System.Text.Encoding.Default.GetBytes(s1)
                     eLen = CType(s1Bytes.Length / 10000, UInt64)
-                    Dim uR As String = ExtractPath & "\" & getname
+                    Dim uR As String = ExtractPath & IO.Path.DirectorySeparatorChar & getname
                     If Not IsInsideFolder(ExtractPath, uR) Then
                         di.Delete(True)
                         Exit Sub

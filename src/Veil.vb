@@ -33,7 +33,7 @@ Public Class Veil
 
 
         Progress.Show()
-        Progress.HI = txtHFile.Text
+        Progress.HostPath = txtHFile.Text
         Progress.ProgressBar2.Maximum = 0
 
         intlst = 0
@@ -53,6 +53,7 @@ Public Class Veil
                 lstErrorF.Items.Add(lstFile.Items.IndexOf(strF))
                 MessageBox.Show(strF & " is not existed!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             ElseIf strF = txtHFile.Text Then
+                lstErrorF.Items.Add(lstFile.Items.IndexOf(strF))
                 MessageBox.Show("A file cannot hide in it self!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 ' Each addition is rounded on its own. Example: two 60000-byte files give 0 + 0.6
@@ -135,8 +136,11 @@ Public Class Veil
             Else
                 Try
                     If ReadRegH() = 0 Then
-                        ' Setting intlst to the count makes the next finished tick take the
-                        ' completion branch.
+                        ' The files not hidden leave the list, so that the completion branch, which
+                        ' the next finished tick takes, deletes only hidden ones.
+                        Do While lstFile.Items.Count > intlst
+                            lstFile.Items.RemoveAt(intlst)
+                        Loop
                         intlst = lstFile.Items.Count
                         MessageBox.Show("No more hidding left!")
                         Exit Sub
@@ -144,7 +148,7 @@ Public Class Veil
                     End If
 
                     Dim strName As String = lstFile.Items.Item(intlst)
-                    Progress.FTH = strName
+                    Progress.FilePath = strName
 
                     Progress.HiLen = My.Computer.FileSystem.GetFileInfo(txtHFile.Text).Length
 
@@ -154,7 +158,7 @@ Public Class Veil
                     Progress.ProgressBar1.Maximum = My.Computer.FileSystem.GetFileInfo(strName).Length / 100000
 
                     Progress.ProgressBar1.Value = 0
-                    Progress.lblP1.Text = 0
+                    Progress.FilePercentLabel.Text = 0
 
                     ' Names over 78 characters are cut to 75 plus "...", so the label text after
                     ' the verb is never longer than 78.
@@ -164,7 +168,7 @@ Public Class Veil
                         Progress.lblName.Text = "Hidding " & strName
                     End If
 
-                    Progress.bgw.RunWorkerAsync()
+                    Progress.HideWorker.RunWorkerAsync()
                     ' The index advances only after RunWorkerAsync returns. If that call throws,
                     ' the empty Catch leaves intlst unchanged and the same file is tried again on
                     ' the next tick.
@@ -253,14 +257,14 @@ Public Class Veil
                     End If
 
                     Progress.ProgressBar1.Value = 0
-                    Progress.lblP1.Text = 0
+                    Progress.FilePercentLabel.Text = 0
 
                     ' lstBytes and lstLength are indexed in parallel with lstEFile, so all three
                     ' must be read with the same index.
                     Progress.fBytes = lstBytes.Items.Item(lstEFile.SelectedIndices.Item(intElst))
                     Progress.fLength = lstLength.Items.Item(lstEFile.SelectedIndices.Item(intElst))
 
-                    Progress.eWR = txtTExtract.Text + strExtractF
+                    Progress.ExtractPath = txtTExtract.Text + strExtractF
 
                     If strExtractF.Length > 78 Then
                         Progress.lblName.Text = "Extracting " & strExtractF.Substring(0, 75) & "..."
@@ -269,9 +273,9 @@ Public Class Veil
 
                     End If
 
-                    Progress.eHI = txtExtract.Text
+                    Progress.ExtractHostPath = txtExtract.Text
                     Progress.ProgressBar1.Maximum = 100
-                    Progress.bge.RunWorkerAsync()
+                    Progress.ExtractWorker.RunWorkerAsync()
                     intElst += 1
 
                 Catch ex As Exception
@@ -330,7 +334,7 @@ Public Class Veil
                     Dim strExtractF As String = lstEFile.Items.Item(intElst).ToString
 
                     If strExtractF.IndexOf(".") < 0 And bl1 = False Then
-                        lstF.Items.Add(lstEFile.SelectedIndices.Item(intElst))
+                        lstF.Items.Add(intElst)
                         intElst += 1
                         blShow = True
                         Exit Sub
@@ -343,12 +347,12 @@ Public Class Veil
 
 
                     Progress.ProgressBar1.Value = 0
-                    Progress.lblP1.Text = 0
+                    Progress.FilePercentLabel.Text = 0
 
                     Progress.fBytes = lstBytes.Items.Item(intElst)
                     Progress.fLength = lstLength.Items.Item(intElst)
 
-                    Progress.eWR = txtTExtract.Text + (strExtractF)
+                    Progress.ExtractPath = txtTExtract.Text + (strExtractF)
 
                     If strExtractF.Length > 78 Then
                         Progress.lblName.Text = "Extracting " & strExtractF.Substring(0, 75) & "..."
@@ -356,9 +360,9 @@ Public Class Veil
                         Progress.lblName.Text = "Extracting " & strExtractF
                     End If
 
-                    Progress.eHI = txtExtract.Text
+                    Progress.ExtractHostPath = txtExtract.Text
                     Progress.ProgressBar1.Maximum = 100
-                    Progress.bge.RunWorkerAsync()
+                    Progress.ExtractWorker.RunWorkerAsync()
                     intElst += 1
                 Catch ex As Exception
                 End Try
@@ -414,12 +418,12 @@ Public Class Veil
                     End If
 
                     Progress.ProgressBar1.Value = 0
-                    Progress.lblP1.Text = 0
+                    Progress.FilePercentLabel.Text = 0
 
                     Progress.fBytes = lstBytes.Items.Item(lstF.Items.Item(intflst))
                     Progress.fLength = lstLength.Items.Item(lstF.Items.Item(intflst))
 
-                    Progress.eWR = txtTExtract.Text + (strExtractF)
+                    Progress.ExtractPath = txtTExtract.Text + (strExtractF)
 
                     If strExtractF.Length > 78 Then
                         Progress.lblName.Text = "Extracting " & strExtractF.Substring(0, 75) & "..."
@@ -427,10 +431,10 @@ Public Class Veil
                         Progress.lblName.Text = "Extracting " & strExtractF
                     End If
 
-                    Progress.eHI = txtExtract.Text
+                    Progress.ExtractHostPath = txtExtract.Text
                     Progress.ProgressBar2.Maximum = 0
                     Progress.ProgressBar1.Maximum = 100
-                    Progress.bge.RunWorkerAsync()
+                    Progress.ExtractWorker.RunWorkerAsync()
                     intflst += 1
 
                 End If
@@ -493,7 +497,7 @@ Public Class Veil
             Progress.blAll = True
             Progress.ProgressBar2.Maximum = lstEFile.Items.Count * 100
         Else
-            Progress.bl1 = False
+            Progress.bl3 = False
             blOne = True
             Progress.blAll = False
 
@@ -525,7 +529,7 @@ Public Class Veil
             blExist = True
         End If
 
-        ' A plain substring test, case-sensitive. Because txtFolder ends in "\", a carrier inside
+        ' A plain substring test, case-sensitive. Because txtFolder ends in the separator, a carrier inside
         ' that folder matches. An empty txtFolder matches at index 0, so this message also appears
         ' when no folder is chosen.
         If txtHFolder.Text.IndexOf(txtFolder.Text) > -1 Then
@@ -557,18 +561,18 @@ Public Class Veil
         bg.Enabled = False
 
         Progress.Show()
-        ' Drops the trailing "\" added by btnBrowse5. Example: "C:\data\" becomes "C:\data".
-        Progress.lblName.Text = txtFolder.Text.Substring(0, txtFolder.Text.LastIndexOf("\"))
+        ' Drops the trailing separator added by btnBrowse5. Example: "C:\data\" becomes "C:\data".
+        Progress.lblName.Text = txtFolder.Text.Substring(0, txtFolder.Text.LastIndexOf(IO.Path.DirectorySeparatorChar))
         If cbHF.Checked Then
-            Progress.blD = True
+            Progress.DeleteFolderAfter = True
         Else
-            Progress.blD = False
+            Progress.DeleteFolderAfter = False
 
         End If
 
-        Progress.hFR = txtFolder.Text.Substring(0, txtFolder.Text.LastIndexOf("\"))
-        Progress.hHI = txtHFolder.Text
-        Progress.bgh.RunWorkerAsync()
+        Progress.FolderPath = txtFolder.Text.Substring(0, txtFolder.Text.LastIndexOf(IO.Path.DirectorySeparatorChar))
+        Progress.FolderHostPath = txtHFolder.Text
+        Progress.FolderHideWorker.RunWorkerAsync()
 
     End Sub
 
@@ -606,9 +610,9 @@ Public Class Veil
 
     Private Sub btnBrowse5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse5.Click
         If FolderBrowser.ShowDialog = Windows.Forms.DialogResult.OK Then
-            ' The trailing "\" is required: btnHFolder strips it off, and the substring check at
+            ' The trailing separator is required: btnHFolder strips it off, and the substring check at
             ' 489 depends on it.
-            txtFolder.Text = FolderBrowser.SelectedPath & "\"
+            txtFolder.Text = FolderBrowser.SelectedPath & IO.Path.DirectorySeparatorChar
         End If
     End Sub
 
@@ -704,9 +708,9 @@ Public Class Veil
         FileDialog.Multiselect = False
         If FileDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             txtExtract.Text = FileDialog.FileName
-            ' The default extract target is the carrier's own folder, with the trailing "\" kept
+            ' The default extract target is the carrier's own folder, with the trailing separator kept
             ' so that names can be appended directly.
-            txtTExtract.Text = FileDialog.FileName.Substring(0, FileDialog.FileName.LastIndexOf("\") + 1)
+            txtTExtract.Text = FileDialog.FileName.Substring(0, FileDialog.FileName.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
             Me.Enabled = False
             bg.Enabled = False
@@ -720,7 +724,7 @@ Public Class Veil
 
     Private Sub btnBrowse4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse4.Click
         If FolderBrowser.ShowDialog = Windows.Forms.DialogResult.OK Then
-            txtTExtract.Text = FolderBrowser.SelectedPath & "\"
+            txtTExtract.Text = FolderBrowser.SelectedPath & IO.Path.DirectorySeparatorChar
         End If
     End Sub
 
@@ -855,7 +859,7 @@ Public Class Veil
             If Not root.EndsWith(IO.Path.DirectorySeparatorChar.ToString) Then
                 root &= IO.Path.DirectorySeparatorChar
             End If
-            ' The name is joined to baseDir with no separator, so baseDir must already end in "\",
+            ' The name is joined to baseDir with no separator, so baseDir must already end in the separator,
             ' as the browse handlers make sure it does.
             Dim target As String = IO.Path.GetFullPath(baseDir + name)
             Return target.StartsWith(root, StringComparison.OrdinalIgnoreCase) AndAlso target.Length > root.Length

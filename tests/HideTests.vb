@@ -1,0 +1,76 @@
+Public Class HideTests
+    Private Const FileStart As String = "!@#$|+_-=\"
+    Private Const FileMiddle As String = "%^&*_+|-=\"
+    Private Const FileEnd As String = "@$^*+_|\-="
+
+    ''' <summary>Hides the files into the carrier through Veil's Hide IT, and waits for its end.</summary>
+    Friend Shared Sub HideFiles(ByVal carrier As String, ByVal ParamArray files() As String)
+        Dim v As Global.Veil.Veil = Ui.Forms.Veil
+        v.lstFile.Items.Clear()
+        v.lstFile.Items.AddRange(files)
+        v.txtHFile.Text = carrier
+        v.btnHFile.PerformClick()
+        Ui.WaitFor(Function() v.Enabled AndAlso Not v.Timer1.Enabled)
+    End Sub
+
+    ''' <summary>Hides the folder into the carrier through Veil's folder Hide IT.</summary>
+    Friend Shared Sub HideFolder(ByVal carrier As String, ByVal folder As String)
+        Dim v As Global.Veil.Veil = Ui.Forms.Veil
+        v.txtFolder.Text = folder & Path.DirectorySeparatorChar
+        v.txtHFolder.Text = carrier
+        v.btnHFolder.PerformClick()
+        Ui.WaitFor(Function() v.Enabled)
+    End Sub
+
+    ''' <summary>The decrypted content of the file that the carrier holds under name.</summary>
+    Private Shared Function ReadBack(ByVal carrier As String, ByVal name As String) As Byte()
+        Dim s As String = Text.Encoding.Default.GetString(File.ReadAllBytes(carrier))
+        Dim first As Integer = s.IndexOf(FileStart & name & ".veil", StringComparison.Ordinal) + 10 + name.Length + 5
+        Dim last As Integer = s.IndexOf(FileMiddle & name & ".veil" & FileEnd, StringComparison.Ordinal)
+        Dim temp As String = Path.Combine(Ui.NewFolder(), name)
+        File.WriteAllBytes(temp & ".veil", Text.Encoding.Default.GetBytes(s.Substring(first, last - first)))
+        FileEnc.Eod(temp & ".veil", temp, FileEnc.CreateKey("secret"), FileEnc.CreateIV("secret"), FileEnc.CryptoAction.ActionDecrypt)
+        Return File.ReadAllBytes(temp)
+    End Function
+
+    <Fact>
+    Public Sub HidingTwoFilesAppendsBothIntactAndStepsTheAllowance()
+        Ui.Run(Sub()
+                   Ui.StartVeil()
+                   Dim dir As String = Ui.NewFolder()
+                   Dim carrier As String = Path.Combine(dir, "carrier.jpg")
+                   File.WriteAllBytes(carrier, Ui.Sample(3000, 50))
+                   File.WriteAllBytes(Path.Combine(dir, "a.dat"), Ui.Sample(120000, 0))
+                   File.WriteAllBytes(Path.Combine(dir, "b.doc"), Ui.Sample(900, 200))
+                   HideFiles(carrier, Path.Combine(dir, "a.dat"), Path.Combine(dir, "b.doc"))
+                   Assert.Equal(Ui.Sample(3000, 50), File.ReadAllBytes(carrier).Take(3000))
+                   Assert.Equal(Ui.Sample(120000, 0), ReadBack(carrier, "a.dat"))
+                   Assert.Equal(Ui.Sample(900, 200), ReadBack(carrier, "b.doc"))
+                   Assert.False(File.Exists(Path.Combine(dir, "a.dat")))
+                   Assert.False(File.Exists(Path.Combine(dir, "b.doc")))
+                   Assert.Equal(1, Ui.Forms.Veil.ReadRegH())
+                   Assert.Equal("Password: Do you want to hide all files with this password?", Ui.Messages(1))
+                   Assert.Equal("Success: Successful hide all files.", Ui.Messages.Last)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HidingAFolderWritesItsSegmentAndRemovesTheFolder()
+        Ui.Run(Sub()
+                   Ui.StartVeil()
+                   Dim dir As String = Ui.NewFolder()
+                   Dim carrier As String = Path.Combine(dir, "carrier.jpg")
+                   File.WriteAllBytes(carrier, Ui.Sample(100, 0))
+                   Dim folder As String = Path.Combine(Ui.NewFolder(), "docs")
+                   Directory.CreateDirectory(folder)
+                   File.WriteAllBytes(Path.Combine(folder, "x.dat"), Ui.Sample(2000, 3))
+                   HideFolder(carrier, folder)
+                   Dim s As String = Text.Encoding.Default.GetString(File.ReadAllBytes(carrier))
+                   Assert.StartsWith(")+^(&*$#!@docs!@#$|+_-=1x.dat.veil", s.Substring(100))
+                   Assert.EndsWith("%^&*_+|-=2x.dat.veil@$^*+_|\-3+$@#^&*$(%docs$%@^&*!)(^", s)
+                   Assert.False(Directory.Exists(folder))
+                   Assert.Equal(2, Ui.Forms.Veil.ReadRegH())
+                   Assert.Equal("Success: Successful hide folder.", Ui.Messages.Last)
+               End Sub)
+    End Sub
+End Class

@@ -1,0 +1,162 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs a test's forms on a thread of their own (the forms' default instances are per thread) and
+''' answers the dialogs that appear there or on the workers' threads, as a user would.
+''' </summary>
+Friend Module Ui
+    ''' <summary>Caption and text of every message box answered, in order.</summary>
+    Public Messages As New List(Of String)
+    Public Password As String = "secret"
+    ''' <summary>The file that a file dialog picks.</summary>
+    Public PickFile As String = ""
+    ''' <summary>The button that a Yes/No message box gets, by its caption.</summary>
+    Public Answer As Func(Of String, DialogResult) = Function(caption) DialogResult.Yes
+    Private answered As New HashSet(Of Form)
+
+    Private work As New Concurrent.BlockingCollection(Of Action)
+    Private uiThread As Threading.Thread
+
+    ''' <summary>
+    ''' Runs test on the one UI thread of the run: under Mono the Windows Forms synchronization
+    ''' context, which brings the workers' completions back, belongs to the first thread that uses it.
+    ''' </summary>
+    Public Sub Run(ByVal test As Action)
+        If uiThread Is Nothing Then
+            uiThread = New Threading.Thread(Sub()
+                                                ' As Application.Run does for the program's own thread.
+                                                Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+                                                For Each item As Action In work.GetConsumingEnumerable()
+                                                    item()
+                                                Next
+                                            End Sub)
+            uiThread.IsBackground = True
+            uiThread.Start()
+            Dim answerer As New Threading.Thread(Sub()
+                                                     Do
+                                                         Threading.Thread.Sleep(50)
+                                                         AnswerDialogs()
+                                                     Loop
+                                                 End Sub)
+            answerer.IsBackground = True
+            answerer.Start()
+        End If
+        SyncLock Messages
+            Messages.Clear()
+        End SyncLock
+        Password = "secret"
+        Answer = Function(caption) DialogResult.Yes
+        Dim failure As Exception = Nothing
+        Dim finished As New Threading.ManualResetEventSlim
+        work.Add(Sub()
+                     Try
+                         test()
+                     Catch ex As Exception
+                         failure = ex
+                     Finally
+                         ' The next test starts from new default instances.
+                         For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) Not x.InvokeRequired).ToList
+                             f.Dispose()
+                         Next
+                         finished.Set()
+                     End Try
+                 End Sub)
+        Assert.True(finished.Wait(TimeSpan.FromMinutes(3)), "The test did not finish. Messages: " & String.Join(" | ", Messages))
+        If failure IsNot Nothing Then
+            Throw New Exception(failure.Message & " Messages: " & String.Join(" | ", Messages), failure)
+        End If
+    End Sub
+
+    Private Sub AnswerDialogs()
+        Dim forms As New List(Of Form)
+        Try
+            forms.AddRange(Application.OpenForms.Cast(Of Form)())
+        Catch ex As InvalidOperationException
+            Exit Sub
+        End Try
+        For Each f As Form In forms
+            If Not f.Visible Then
+                answered.Remove(f)
+            ElseIf Not answered.Contains(f) Then
+                Dim reply As Action = DialogReply(f)
+                If reply IsNot Nothing Then
+                    answered.Add(f)
+                    f.BeginInvoke(Sub()
+                                      reply()
+                                      answered.Remove(f)
+                                  End Sub)
+                End If
+            End If
+        Next
+    End Sub
+
+    Private Function DialogReply(ByVal f As Form) As Action
+        If TypeOf f Is pD Then
+            Return Sub()
+                       CType(f, pD).TextBox1.Text = Password
+                       f.DialogResult = DialogResult.OK
+                   End Sub
+        ElseIf f.GetType.Name.EndsWith("MessageBoxForm") Then
+            Dim text As String = f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.Name = "msgbox_text").Select(Function(x) CStr(x.GetValue(f))).FirstOrDefault
+            SyncLock Messages
+                Messages.Add(f.Text & ": " & text)
+            End SyncLock
+            Dim buttons As List(Of Button) = Controls(f).OfType(Of Button).ToList
+            Dim result As DialogResult = If(buttons.Count > 1, Answer(f.Text), DialogResult.OK)
+            Return Sub() f.DialogResult = result
+        ElseIf f.GetType.Name.Contains("FileDialog") Then
+            Return Sub()
+                       Controls(f).OfType(Of ComboBox).First.Text = PickFile
+                       Controls(f).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                   End Sub
+        End If
+        Return Nothing
+    End Function
+
+    Private Function Controls(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Controls(c)))
+    End Function
+
+    ''' <summary>Pumps the UI thread's messages until done holds, for at most a minute.</summary>
+    Public Sub WaitFor(ByVal done As Func(Of Boolean))
+        Dim until As Date = Now.AddMinutes(1)
+        Do Until done()
+            Assert.True(Now < until, "Timed out. Messages: " & String.Join(" | ", Messages) & " Forms: " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType.Name & f.Visible)))
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        Loop
+    End Sub
+
+    ''' <summary>Sets the trial allowance through the program's own registry module.</summary>
+    Public Sub SetAllowance(ByVal hides As String, ByVal extractions As String)
+        ModReg.SetRegValue(RegistryHive.CurrentUser, "Control Panel\International", "sLength", hides)
+        ModReg.SetRegValue(RegistryHive.CurrentUser, "Control Panel\International", "iLength", "")
+        ModReg.SetRegValue(RegistryHive.CurrentUser, "Control Panel\International", "sNumber", extractions)
+        ModReg.SetRegValue(RegistryHive.CurrentUser, "Control Panel\Desktop", "DragWindow", "")
+    End Sub
+
+    ''' <summary>The program's default form instances of the calling thread.</summary>
+    Public ReadOnly Property Forms As Global.Veil.My.MyProject.MyForms
+        Get
+            Return Global.Veil.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>Shows Veil with an allowance, as the program starts it.</summary>
+    Public Sub StartVeil()
+        SetAllowance(" ", " ")
+        Forms.Veil.Show()
+        WaitFor(Function() Messages.Count > 0)
+    End Sub
+
+    Public Function NewFolder() As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "veil-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(dir)
+        Return dir
+    End Function
+
+    ''' <summary>Bytes 0 to 255, repeated, so that every byte value goes through.</summary>
+    Public Function Sample(ByVal length As Integer, ByVal seed As Integer) As Byte()
+        Return Enumerable.Range(seed, length).Select(Function(i) CByte(i Mod 256)).ToArray
+    End Function
+End Module
