@@ -168,6 +168,8 @@ Public Class Veil
                         Progress.lblName.Text = "Hidding " & strName
                     End If
 
+                    ' Busy from the start, so that no tick starts the next file before this one is read.
+                    Progress.blDone = False
                     Progress.HideWorker.RunWorkerAsync()
                     ' The index advances only after RunWorkerAsync returns. If that call throws,
                     ' the empty Catch leaves intlst unchanged and the same file is tried again on
@@ -275,6 +277,7 @@ Public Class Veil
 
                     Progress.ExtractHostPath = txtExtract.Text
                     Progress.ProgressBar1.Maximum = 100
+                    Progress.blEdone = False
                     Progress.ExtractWorker.RunWorkerAsync()
                     intElst += 1
 
@@ -362,6 +365,7 @@ Public Class Veil
 
                     Progress.ExtractHostPath = txtExtract.Text
                     Progress.ProgressBar1.Maximum = 100
+                    Progress.blEdone = False
                     Progress.ExtractWorker.RunWorkerAsync()
                     intElst += 1
                 Catch ex As Exception
@@ -374,12 +378,12 @@ Public Class Veil
 
     ''' <summary>
     ''' Works through the lstEFile indices set aside in lstF, one per tick, advancing intflst once
-    ''' Progress reports the previous one done.
+    ''' Progress reports the previous one done, and ends once the last one is done too.
     ''' </summary>
     Private Sub Timer5_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer5.Tick
 
         If lstF.Items.Count > 0 Then
-            If intflst > lstF.Items.Count - 1 Then
+            If intflst > lstF.Items.Count - 1 And Progress.blEdone = True Then
 
                 If Progress.lstIndex.Items.Count > 0 Then
 
@@ -434,6 +438,7 @@ Public Class Veil
                     Progress.ExtractHostPath = txtExtract.Text
                     Progress.ProgressBar2.Maximum = 0
                     Progress.ProgressBar1.Maximum = 100
+                    Progress.blEdone = False
                     Progress.ExtractWorker.RunWorkerAsync()
                     intflst += 1
 
@@ -733,7 +738,7 @@ Public Class Veil
     ''' spaces there means none are left. Otherwise sLength decides: one space gives 3, two give 2,
     ''' three give 1, and anything else (missing or empty included) gives 0.
     ''' </summary>
-    Public Function ReadRegH() As Integer
+    Public Shared Function ReadRegH() As Integer
 
         Const RV As RegistryHive = RegistryHive.CurrentUser
         Dim str = ModReg.RegValue(RV, "Control Panel\International", "iLength", "")
@@ -764,7 +769,7 @@ Public Class Veil
     ''' with sLength " ", both values become "  " and the result is 3; ReadRegH then reads iLength "
     ''' " and returns 2.
     ''' </summary>
-    Public Function WriteRegH() As Integer
+    Public Shared Function WriteRegH() As Integer
 
         Const RV As RegistryHive = RegistryHive.CurrentUser
         Dim str = ModReg.RegValue(RV, "Control Panel\International", "sLength", "")
@@ -793,7 +798,7 @@ Public Class Veil
     ''' Same encoding as ReadRegH, for extract runs: DragWindow plays the part of iLength and
     ''' sNumber the part of sLength.
     ''' </summary>
-    Public Function ReadRegE() As Integer
+    Public Shared Function ReadRegE() As Integer
 
         Const RV As RegistryHive = RegistryHive.CurrentUser
         Dim str = ModReg.RegValue(RV, "Control Panel\Desktop", "DragWindow", "")
@@ -823,7 +828,7 @@ Public Class Veil
     ''' Same stepping as WriteRegH, with sNumber as the counter and DragWindow as the marker
     ''' ReadRegE checks first.
     ''' </summary>
-    Public Function WriteRegE() As Integer
+    Public Shared Function WriteRegE() As Integer
 
         Const RV As RegistryHive = RegistryHive.CurrentUser
         Dim str = ModReg.RegValue(RV, "Control Panel\International", "sNumber", "")

@@ -48,7 +48,7 @@ Public Class HideTests
                    Assert.Equal(Ui.Sample(900, 200), ReadBack(carrier, "b.doc"))
                    Assert.False(File.Exists(Path.Combine(dir, "a.dat")))
                    Assert.False(File.Exists(Path.Combine(dir, "b.doc")))
-                   Assert.Equal(1, Ui.Forms.Veil.ReadRegH())
+                   Assert.Equal(1, Global.Veil.Veil.ReadRegH())
                    Assert.Equal("Password: Do you want to hide all files with this password?", Ui.Messages(1))
                    Assert.Equal("Success: Successful hide all files.", Ui.Messages.Last)
                End Sub)
@@ -69,8 +69,59 @@ Public Class HideTests
                    Assert.StartsWith(")+^(&*$#!@docs!@#$|+_-=1x.dat.veil", s.Substring(100))
                    Assert.EndsWith("%^&*_+|-=2x.dat.veil@$^*+_|\-3+$@#^&*$(%docs$%@^&*!)(^", s)
                    Assert.False(Directory.Exists(folder))
-                   Assert.Equal(2, Ui.Forms.Veil.ReadRegH())
+                   Assert.Equal(2, Global.Veil.Veil.ReadRegH())
                    Assert.Equal("Success: Successful hide folder.", Ui.Messages.Last)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HidingFilesRefusesWhatItCannotHide()
+        Ui.Run(Sub()
+                   Ui.StartVeil()
+                   Dim v As Global.Veil.Veil = Ui.Forms.Veil
+                   Dim dir As String = Ui.NewFolder()
+                   Dim carrier As String = Path.Combine(dir, "carrier.jpg")
+                   File.WriteAllBytes(carrier, Ui.Sample(100, 0))
+                   Dim files() As String = {"a.dat", "b.dat", "c.dat", "notes.txt"}.Select(Function(f) Path.Combine(dir, f)).ToArray
+                   For Each f As String In files
+                       File.WriteAllBytes(f, Ui.Sample(500, 9))
+                   Next
+                   Ui.PickFile = files(3)
+                   v.btnBrowse2.PerformClick()
+                   Assert.Equal("Error: Files can't hide in a TXT file!", Ui.Messages.Last)
+                   HideFiles("")
+                   Assert.Equal({"Error: Please select a file to hide!", "Error: Please select a file to carry hidden files!"}, Ui.Messages.Skip(2))
+                   ' A missing file and the carrier itself leave the list; the rest is hidden.
+                   HideFiles(carrier, Path.Combine(dir, "missing.dat"), carrier, files(0))
+                   Assert.Equal({"Error: " & Path.Combine(dir, "missing.dat") & " is not existed!", "Error: A file cannot hide in it self!"}, Ui.Messages.Skip(4).Take(2))
+                   Assert.Equal({files(0)}, v.lstFile.Items.Cast(Of String))
+                   Dim hidden() As Byte = File.ReadAllBytes(carrier)
+                   Assert.DoesNotContain("carrier.jpg", Text.Encoding.Default.GetString(hidden))
+                   ' A name that the carrier already holds.
+                   File.WriteAllBytes(files(0), Ui.Sample(500, 9))
+                   HideFiles(carrier, files(0))
+                   Assert.Contains("Error: " & files(0) & " is already existed in " & carrier, Ui.Messages)
+                   Assert.Equal(hidden, File.ReadAllBytes(carrier))
+                   ' With one hide left, only the file hidden is deleted.
+                   Ui.SetAllowance("   ", " ")
+                   HideFiles(carrier, files(1), files(2))
+                   Assert.Contains(": No more hidding left!", Ui.Messages)
+                   Assert.False(File.Exists(files(1)))
+                   Assert.True(File.Exists(files(2)))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HidingAFolderRefusesSubFoldersAndACarrierInsideIt()
+        Ui.Run(Sub()
+                   Ui.StartVeil()
+                   Dim folder As String = Ui.NewFolder()
+                   File.WriteAllBytes(Path.Combine(folder, "carrier.jpg"), Ui.Sample(100, 0))
+                   HideFolder(Path.Combine(folder, "carrier.jpg"), folder)
+                   Directory.CreateDirectory(Path.Combine(folder, "sub"))
+                   HideFolder(Path.Combine(Ui.NewFolder(), "other.jpg"), folder)
+                   Assert.Equal({"Error: A folder cannot hide in a file that same directory as the folder", "Error: Sorry, the folder cannot contains sub-folder."}, Ui.Messages.Skip(1))
+                   Assert.Equal(Ui.Sample(100, 0), File.ReadAllBytes(Path.Combine(folder, "carrier.jpg")))
                End Sub)
     End Sub
 End Class

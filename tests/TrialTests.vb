@@ -3,14 +3,13 @@ Public Class TrialTests
     Public Sub EachHideAndExtractionStepsTheAllowanceDownToZero()
         Ui.Run(Sub()
                    Ui.SetAllowance(" ", " ")
-                   Dim v As New Global.Veil.Veil
-                   Dim hides As New List(Of Integer) From {v.ReadRegH()}
-                   Dim extractions As New List(Of Integer) From {v.ReadRegE()}
+                   Dim hides As New List(Of Integer) From {Global.Veil.Veil.ReadRegH()}
+                   Dim extractions As New List(Of Integer) From {Global.Veil.Veil.ReadRegE()}
                    For i As Integer = 1 To 4
-                       v.WriteRegH()
-                       hides.Add(v.ReadRegH())
-                       v.WriteRegE()
-                       extractions.Add(v.ReadRegE())
+                       Global.Veil.Veil.WriteRegH()
+                       hides.Add(Global.Veil.Veil.ReadRegH())
+                       Global.Veil.Veil.WriteRegE()
+                       extractions.Add(Global.Veil.Veil.ReadRegE())
                    Next
                    Assert.Equal({3, 2, 1, 0, 0}, hides)
                    Assert.Equal({3, 2, 1, 0, 0}, extractions)

@@ -6,7 +6,14 @@
 ''' </summary>
 Friend Module Ui
     ''' <summary>Caption and text of every message box answered, in order.</summary>
-    Public Messages As New List(Of String)
+    Private said As New List(Of String)
+    Public ReadOnly Property Messages As String()
+        Get
+            SyncLock said
+                Return said.ToArray
+            End SyncLock
+        End Get
+    End Property
     Public Password As String = "secret"
     ''' <summary>The file that a file dialog picks.</summary>
     Public PickFile As String = ""
@@ -41,8 +48,8 @@ Friend Module Ui
             answerer.IsBackground = True
             answerer.Start()
         End If
-        SyncLock Messages
-            Messages.Clear()
+        SyncLock said
+            said.Clear()
         End SyncLock
         Password = "secret"
         Answer = Function(caption) DialogResult.Yes
@@ -55,7 +62,7 @@ Friend Module Ui
                          failure = ex
                      Finally
                          ' The next test starts from new default instances.
-                         For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) Not x.InvokeRequired).ToList
+                         For Each f As Form In OpenForms().Where(Function(x) Not x.InvokeRequired)
                              f.Dispose()
                          Next
                          finished.Set()
@@ -67,46 +74,72 @@ Friend Module Ui
         End If
     End Sub
 
+    ''' <summary>
+    ''' Answers each dialog once while it is up. A form that goes away meanwhile throws, and is left
+    ''' to the next round.
+    ''' </summary>
     Private Sub AnswerDialogs()
-        Dim forms As New List(Of Form)
         Try
-            forms.AddRange(Application.OpenForms.Cast(Of Form)())
-        Catch ex As InvalidOperationException
-            Exit Sub
-        End Try
-        For Each f As Form In forms
-            If Not f.Visible Then
-                answered.Remove(f)
-            ElseIf Not answered.Contains(f) Then
+            For Each f As Form In OpenForms()
+                SyncLock answered
+                    If Not f.Visible Then
+                        answered.Remove(f)
+                        Continue For
+                    ElseIf answered.Contains(f) Then
+                        Continue For
+                    End If
+                End SyncLock
                 Dim reply As Action = DialogReply(f)
                 If reply IsNot Nothing Then
-                    answered.Add(f)
+                    SyncLock answered
+                        answered.Add(f)
+                    End SyncLock
+                    f.BeginInvoke(reply)
+                    If TypeOf f Is pD Then
+                        ' Mono keeps one caret for all threads and can draw it from another thread
+                        ' as the dialog closes: the box lets it go first, then the dialog closes.
+                        Threading.Thread.Sleep(300)
+                        f.BeginInvoke(Sub() f.DialogResult = DialogResult.OK)
+                    End If
                     f.BeginInvoke(Sub()
-                                      reply()
-                                      answered.Remove(f)
+                                      SyncLock answered
+                                          answered.Remove(f)
+                                      End SyncLock
                                   End Sub)
                 End If
-            End If
-        Next
+            Next
+        Catch ex As Exception
+        End Try
     End Sub
+
+    ''' <summary>The open forms of all threads, taken while none opens or closes.</summary>
+    Private Function OpenForms() As List(Of Form)
+        Do
+            Try
+                Return Application.OpenForms.Cast(Of Form).ToList
+            Catch ex As InvalidOperationException
+            End Try
+        Loop
+    End Function
 
     Private Function DialogReply(ByVal f As Form) As Action
         If TypeOf f Is pD Then
             Return Sub()
                        CType(f, pD).TextBox1.Text = Password
-                       f.DialogResult = DialogResult.OK
+                       CType(f, pD).btnOK.Focus()
                    End Sub
         ElseIf f.GetType.Name.EndsWith("MessageBoxForm") Then
             Dim text As String = f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.Name = "msgbox_text").Select(Function(x) CStr(x.GetValue(f))).FirstOrDefault
-            SyncLock Messages
-                Messages.Add(f.Text & ": " & text)
+            SyncLock said
+                said.Add(f.Text & ": " & text)
             End SyncLock
             Dim buttons As List(Of Button) = Controls(f).OfType(Of Button).ToList
             Dim result As DialogResult = If(buttons.Count > 1, Answer(f.Text), DialogResult.OK)
             Return Sub() f.DialogResult = result
-        ElseIf f.GetType.Name.Contains("FileDialog") Then
+        ElseIf f.GetType.Name = "DialogForm" Then
+            ' Mono's file dialog: the file name box is the last plain ComboBox.
             Return Sub()
-                       Controls(f).OfType(Of ComboBox).First.Text = PickFile
+                       Controls(f).OfType(Of ComboBox).Last(Function(c) c.GetType Is GetType(ComboBox)).Text = PickFile
                        Controls(f).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
                    End Sub
         End If
@@ -117,11 +150,18 @@ Friend Module Ui
         Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Controls(c)))
     End Function
 
+    ''' <summary>Clicks the control, as a user would, through its own Click handlers.</summary>
+    Public Sub Click(ByVal target As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
+    End Sub
+
     ''' <summary>Pumps the UI thread's messages until done holds, for at most a minute.</summary>
     Public Sub WaitFor(ByVal done As Func(Of Boolean))
         Dim until As Date = Now.AddMinutes(1)
         Do Until done()
-            Assert.True(Now < until, "Timed out. Messages: " & String.Join(" | ", Messages) & " Forms: " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType.Name & f.Visible)))
+            If Now > until Then
+                Assert.True(False, "Timed out. Messages: " & String.Join(" | ", Messages))
+            End If
             Application.DoEvents()
             Threading.Thread.Sleep(5)
         Loop
