@@ -18,6 +18,8 @@ Partial Class LoadName
         '
         'LoadName
         '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(300, 33)
         Me.ControlBox = False
         Me.Controls.Add(Me.Label1)

@@ -45,6 +45,8 @@ Partial Class pD
         '
         'pD
         '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.AcceptButton = Me.btnOK
         Me.CancelButton = Me.btnCancel
         Me.ClientSize = New System.Drawing.Size(284, 86)
