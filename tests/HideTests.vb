@@ -55,6 +55,26 @@ Public Class HideTests
     End Sub
 
     <Fact>
+    Public Sub AnsweringNoAsksThePasswordPerFileAndRestoresEachOriginal()
+        Ui.Run(Sub()
+                   Ui.StartVeil()
+                   Ui.Answer = Function(caption) DialogResult.No
+                   Ui.Forms.Veil.cbH.Checked = False
+                   Dim dir As String = Ui.NewFolder()
+                   Dim carrier As String = Path.Combine(dir, "carrier.jpg")
+                   File.WriteAllBytes(carrier, Ui.Sample(100, 0))
+                   File.WriteAllBytes(Path.Combine(dir, "a.dat"), Ui.Sample(700, 1))
+                   File.WriteAllBytes(Path.Combine(dir, "b.dat"), Ui.Sample(800, 2))
+                   HideFiles(carrier, Path.Combine(dir, "a.dat"), Path.Combine(dir, "b.dat"))
+                   Assert.Equal(2, Ui.Messages.Where(Function(m) m.StartsWith("Password:")).Count)
+                   Assert.Equal(Ui.Sample(700, 1), File.ReadAllBytes(Path.Combine(dir, "a.dat")))
+                   Assert.Equal(Ui.Sample(800, 2), File.ReadAllBytes(Path.Combine(dir, "b.dat")))
+                   Assert.Equal(Ui.Sample(800, 2), ReadBack(carrier, "b.dat"))
+                   Assert.Empty(Directory.GetFiles(dir, "*.veil"))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub HidingAFolderWritesItsSegmentAndRemovesTheFolder()
         Ui.Run(Sub()
                    Ui.StartVeil()

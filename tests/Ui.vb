@@ -20,6 +20,7 @@ Friend Module Ui
     ''' <summary>The button that a Yes/No message box gets, by its caption.</summary>
     Public Answer As Func(Of String, DialogResult) = Function(caption) DialogResult.Yes
     Private answered As New HashSet(Of Form)
+    Private passwordAnswered As New Dictionary(Of Form, Date)
 
     Private work As New Concurrent.BlockingCollection(Of Action)
     Private uiThread As Threading.Thread
@@ -50,6 +51,9 @@ Friend Module Ui
         End If
         SyncLock said
             said.Clear()
+        End SyncLock
+        SyncLock answered
+            answered.Clear()
         End SyncLock
         Password = "secret"
         Answer = Function(caption) DialogResult.Yes
@@ -89,23 +93,24 @@ Friend Module Ui
                         Continue For
                     End If
                 End SyncLock
+                ' The same password dialog shows again on the same worker thread: one still up a
+                ' second after its answer is showing again.
+                If TypeOf f Is pD AndAlso passwordAnswered.ContainsKey(f) AndAlso Now < passwordAnswered(f).AddSeconds(1) Then
+                    Continue For
+                End If
                 Dim reply As Action = DialogReply(f)
-                If reply IsNot Nothing Then
+                If TypeOf f Is pD Then
+                    f.BeginInvoke(reply)
+                    ' Mono keeps one caret for all threads and can draw it from another thread as
+                    ' the dialog closes: the box lets it go first, then the dialog closes.
+                    Threading.Thread.Sleep(300)
+                    f.BeginInvoke(Sub() f.DialogResult = DialogResult.OK)
+                    passwordAnswered(f) = Now
+                ElseIf reply IsNot Nothing Then
                     SyncLock answered
                         answered.Add(f)
                     End SyncLock
                     f.BeginInvoke(reply)
-                    If TypeOf f Is pD Then
-                        ' Mono keeps one caret for all threads and can draw it from another thread
-                        ' as the dialog closes: the box lets it go first, then the dialog closes.
-                        Threading.Thread.Sleep(300)
-                        f.BeginInvoke(Sub() f.DialogResult = DialogResult.OK)
-                    End If
-                    f.BeginInvoke(Sub()
-                                      SyncLock answered
-                                          answered.Remove(f)
-                                      End SyncLock
-                                  End Sub)
                 End If
             Next
         Catch ex As Exception
