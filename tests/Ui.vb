@@ -31,15 +31,19 @@ Friend Module Ui
     ''' </summary>
     Public Sub Run(ByVal test As Action)
         If uiThread Is Nothing Then
+            Dim ready As New Threading.ManualResetEventSlim
             uiThread = New Threading.Thread(Sub()
                                                 ' As Application.Run does for the program's own thread.
                                                 Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+                                                ready.Set()
                                                 For Each item As Action In work.GetConsumingEnumerable()
                                                     item()
                                                 Next
                                             End Sub)
             uiThread.IsBackground = True
             uiThread.Start()
+            ' Windows Forms starts on the UI thread before the answerer looks at any form.
+            ready.Wait()
             Dim answerer As New Threading.Thread(Sub()
                                                      Do
                                                          Threading.Thread.Sleep(50)
