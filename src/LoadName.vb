@@ -26,8 +26,9 @@ Public Class LoadName
         For Each range As Integer() In ranges
             hBytes.RemoveRange(range(0), range(1) - range(0))
         Next
-        File.WriteAllBytes(HI, hBytes.ToArray)
-        e.Result = ReadEntries(hBytes.ToArray)
+        Dim carrier() As Byte = hBytes.ToArray
+        File.WriteAllBytes(HI, carrier)
+        e.Result = ReadEntries(carrier)
     End Sub
 
     ''' <summary>

@@ -1,7 +1,7 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Runs a test's forms on a thread of their own (the forms' default instances are per thread) and
+''' Runs the tests' forms on one UI thread (the forms' default instances are per thread) and
 ''' answers the dialogs that appear there or on the workers' threads, as a user would.
 ''' </summary>
 Friend Module Ui
@@ -102,19 +102,24 @@ Friend Module Ui
                 If TypeOf f Is pD AndAlso passwordAnswered.ContainsKey(f) AndAlso Now < passwordAnswered(f).AddSeconds(1) Then
                     Continue For
                 End If
-                Dim reply As Action = DialogReply(f)
                 If TypeOf f Is pD Then
-                    f.BeginInvoke(reply)
+                    f.BeginInvoke(Sub()
+                                      CType(f, pD).TextBox1.Text = Password
+                                      CType(f, pD).btnOK.Focus()
+                                  End Sub)
                     ' Mono keeps one caret for all threads and can draw it from another thread as
                     ' the dialog closes: the box lets it go first, then the dialog closes.
                     Threading.Thread.Sleep(300)
                     f.BeginInvoke(Sub() f.DialogResult = DialogResult.OK)
                     passwordAnswered(f) = Now
-                ElseIf reply IsNot Nothing Then
-                    SyncLock answered
-                        answered.Add(f)
-                    End SyncLock
-                    f.BeginInvoke(reply)
+                Else
+                    Dim reply As Action = DialogReply(f)
+                    If reply IsNot Nothing Then
+                        SyncLock answered
+                            answered.Add(f)
+                        End SyncLock
+                        f.BeginInvoke(reply)
+                    End If
                 End If
             Next
         Catch ex As Exception
@@ -132,12 +137,7 @@ Friend Module Ui
     End Function
 
     Private Function DialogReply(ByVal f As Form) As Action
-        If TypeOf f Is pD Then
-            Return Sub()
-                       CType(f, pD).TextBox1.Text = Password
-                       CType(f, pD).btnOK.Focus()
-                   End Sub
-        ElseIf f.GetType.Name.EndsWith("MessageBoxForm") Then
+        If f.GetType.Name.EndsWith("MessageBoxForm") Then
             Dim text As String = f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.Name = "msgbox_text").Select(Function(x) CStr(x.GetValue(f))).FirstOrDefault
             SyncLock said
                 said.Add(f.Text & ": " & text)
