@@ -162,9 +162,8 @@ Public Class Progress
         pD.TextBox1.Focus()
         If pD.DialogResult = Windows.Forms.DialogResult.OK Then
             Dim pw As String = pD.TextBox1.Text
+            pD.allclear()
             Dim di As New IO.DirectoryInfo(FolderPath)
-            Dim iFiles As UInt64 = CType(di.GetFiles.Length, UInt64)
-            ProgressBar2.Maximum = CInt(iFiles / 100000)
             Dim files As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(FolderPath)
             Dim hs As New FileStream(FolderHostPath, FileMode.Open)
             hs.Position = hs.Length
@@ -175,9 +174,6 @@ Public Class Progress
 
                 If Veil.ReadRegH = 0 Then
                     hs.Close()
-                    Veil.Enabled = True
-                    bg.Enabled = True
-                    Veil.BringToFront()
                     MessageBox.Show("No more hidding left!")
                     Exit Sub
                 End If
@@ -261,9 +257,6 @@ Public Class Progress
                 Dim s As String = cs(fBytes)
                 Do
                     If Veil.ReadRegE = 0 Then
-                        Veil.Enabled = True
-                        bg.Enabled = True
-                        Veil.BringToFront()
                         Me.Close()
                         MessageBox.Show("No more extraction left!")
                         Exit Sub
@@ -328,6 +321,7 @@ Public Class Progress
                         fs.SetLength(0)
                     Else
                         fs.Close()
+                        File.Delete(ExtractPath)
                         Exit Sub
                     End If
                 End If

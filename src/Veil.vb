@@ -115,6 +115,13 @@ Public Class Veil
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
         If Progress.blDone = True Then
+            ' A file that was not hidden (its password cancelled, or its name already in the
+            ' carrier) is back under its own path in FilePath, and leaves the list, so that the
+            ' completion branch deletes only hidden ones.
+            If intlst > 0 AndAlso Progress.FilePath = lstFile.Items.Item(intlst - 1) Then
+                lstFile.Items.RemoveAt(intlst - 1)
+                intlst -= 1
+            End If
             If intlst = lstFile.Items.Count Then
 
                 Me.Enabled = True
@@ -576,6 +583,8 @@ Public Class Veil
         End If
 
         Progress.FolderPath = txtFolder.Text.Substring(0, txtFolder.Text.LastIndexOf(IO.Path.DirectorySeparatorChar))
+        ' The bar belongs to this thread, so it is set here and not in the worker.
+        Progress.ProgressBar2.Maximum = CInt(My.Computer.FileSystem.GetFiles(Progress.FolderPath).Count / 100000)
         Progress.FolderHostPath = txtHFolder.Text
         Progress.FolderHideWorker.RunWorkerAsync()
 

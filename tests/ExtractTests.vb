@@ -24,16 +24,14 @@ Public Class ExtractTests
         Return carrier
     End Function
 
-    ''' <summary>Extracts to a new folder with Extract IT, and returns that folder.</summary>
-    Private Shared Function Extract(ByVal all As Boolean, ByVal ParamArray selected() As Integer) As String
+    ''' <summary>Extracts to target (a new folder by default) with Extract IT, and returns it.</summary>
+    Private Shared Function Extract(ByVal all As Boolean, ByVal selected As Integer, Optional ByVal target As String = Nothing) As String
         Dim v As Global.Veil.Veil = Ui.Forms.Veil
-        Dim target As String = Ui.NewFolder()
+        target = If(target, Ui.NewFolder())
         v.txtTExtract.Text = target & Path.DirectorySeparatorChar
         v.cbE.Checked = all
         v.lstEFile.ClearSelected()
-        For Each i As Integer In selected
-            v.lstEFile.SetSelected(i, True)
-        Next
+        v.lstEFile.SetSelected(selected, True)
         v.Button3.PerformClick()
         Ui.WaitFor(Function() v.Enabled AndAlso Not v.Timer2.Enabled AndAlso Not v.Timer5.Enabled)
         Return target
@@ -82,7 +80,7 @@ Public Class ExtractTests
     End Sub
 
     <Fact>
-    Public Sub AWrongPasswordOrNoAllowanceLeavesNothingBehind()
+    Public Sub AWrongPasswordNoToReplaceOrNoAllowanceLeavesNothingBehind()
         Ui.Run(Sub()
                    Dim carrier As String = OpenSample()
                    Dim before() As Byte = File.ReadAllBytes(carrier)
@@ -94,6 +92,14 @@ Public Class ExtractTests
                    Assert.Equal(before, File.ReadAllBytes(carrier))
                    Assert.Equal({"a.dat", "b.doc", "docs"}, Names)
                    Assert.Equal(2, Ui.Messages.Where(Function(m) m = "Error: The password is wrong!").Count)
+                   ' "No" to replace keeps the file that is there, and nothing is left beside it.
+                   Dim kept As String = Ui.NewFolder()
+                   File.WriteAllBytes(Path.Combine(kept, "b.doc"), Ui.Sample(10, 0))
+                   Ui.Answer = Function(caption) DialogResult.No
+                   Extract(False, 1, kept)
+                   Assert.Equal({Path.Combine(kept, "b.doc")}, Directory.GetFiles(kept))
+                   Assert.Equal(Ui.Sample(10, 0), File.ReadAllBytes(Path.Combine(kept, "b.doc")))
+                   Assert.Equal(before, File.ReadAllBytes(carrier))
                    Ui.SetAllowance(" ", "")
                    Assert.Empty(Directory.GetFileSystemEntries(Extract(False, 1)))
                    Assert.Equal(": No more extraction left!", Ui.Messages.Last)

@@ -91,6 +91,12 @@ Public Class HideTests
                    Assert.False(Directory.Exists(folder))
                    Assert.Equal(2, Global.Veil.Veil.ReadRegH())
                    Assert.Equal("Success: Successful hide folder.", Ui.Messages.Last)
+                   ' The folder's password does not stay in its thread's dialog, so a file hidden
+                   ' next is hidden with the password typed for it.
+                   Assert.All(Ui.PasswordDialogs, Sub(d) Assert.Equal("", d.TextBox1.Text))
+                   File.WriteAllBytes(Path.Combine(dir, "a.dat"), Ui.Sample(700, 1))
+                   HideFiles(carrier, Path.Combine(dir, "a.dat"))
+                   Assert.Equal(Ui.Sample(700, 1), ReadBack(carrier, "a.dat"))
                End Sub)
     End Sub
 
@@ -117,11 +123,17 @@ Public Class HideTests
                    Assert.Equal({files(0)}, v.lstFile.Items.Cast(Of String))
                    Dim hidden() As Byte = File.ReadAllBytes(carrier)
                    Assert.DoesNotContain("carrier.jpg", Text.Encoding.Default.GetString(hidden))
-                   ' A name that the carrier already holds.
+                   ' A name that the carrier already holds, and a cancelled password: nothing is
+                   ' hidden, and the listed file stays.
                    File.WriteAllBytes(files(0), Ui.Sample(500, 9))
                    HideFiles(carrier, files(0))
                    Assert.Contains("Error: " & files(0) & " is already existed in " & carrier, Ui.Messages)
+                   Ui.Password = Nothing
+                   HideFiles(carrier, files(1))
+                   Ui.Password = "secret"
                    Assert.Equal(hidden, File.ReadAllBytes(carrier))
+                   Assert.Equal(Ui.Sample(500, 9), File.ReadAllBytes(files(0)))
+                   Assert.Equal(Ui.Sample(500, 9), File.ReadAllBytes(files(1)))
                    ' With one hide left, only the file hidden is deleted.
                    Ui.SetAllowance("   ", " ")
                    HideFiles(carrier, files(1), files(2))

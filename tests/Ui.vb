@@ -14,13 +14,17 @@ Friend Module Ui
             End SyncLock
         End Get
     End Property
+    ''' <summary>The password typed in a password dialog; Nothing cancels it.</summary>
     Public Password As String = "secret"
+    ''' <summary>The password dialogs answered in this test: each thread keeps its own for the next.</summary>
+    Public PasswordDialogs As New List(Of pD)
     ''' <summary>The file that a file dialog picks.</summary>
     Public PickFile As String = ""
     ''' <summary>The button that a Yes/No message box gets, by its caption.</summary>
     Public Answer As Func(Of String, DialogResult) = Function(caption) DialogResult.Yes
     Private answered As New HashSet(Of Form)
-    Private passwordAnswered As New Dictionary(Of Form, Date)
+    ''' <summary>The password dialogs that answer themselves each time their thread shows them.</summary>
+    Private hooked As New HashSet(Of Form)
 
     Private work As New Concurrent.BlockingCollection(Of Action)
     Private uiThread As Threading.Thread
@@ -60,6 +64,9 @@ Friend Module Ui
             answered.Clear()
         End SyncLock
         Password = "secret"
+        SyncLock PasswordDialogs
+            PasswordDialogs.Clear()
+        End SyncLock
         Answer = Function(caption) DialogResult.Yes
         Dim failure As Exception = Nothing
         Dim finished As New Threading.ManualResetEventSlim
@@ -83,35 +90,32 @@ Friend Module Ui
     End Sub
 
     ''' <summary>
-    ''' Answers each dialog once while it is up. A form that goes away meanwhile throws, and is left
-    ''' to the next round.
+    ''' Answers each dialog once while it is up, on the dialog's own thread. Under Mono, BeginInvoke
+    ''' on a form without a handle makes one on the calling thread, so a dialog is reached only once
+    ''' its own thread has made its handle. A password dialog is reached once: from then on it
+    ''' answers itself each time its thread shows it. A form that goes away meanwhile throws, and is
+    ''' left to the next round.
     ''' </summary>
     Private Sub AnswerDialogs()
         Try
             For Each f As Form In OpenForms()
+                If hooked.Contains(f) Then
+                    Continue For
+                End If
                 SyncLock answered
                     If Not f.Visible Then
                         answered.Remove(f)
                         Continue For
-                    ElseIf answered.Contains(f) Then
+                    ElseIf answered.Contains(f) OrElse Not f.IsHandleCreated Then
                         Continue For
                     End If
                 End SyncLock
-                ' The same password dialog shows again on the same worker thread: one still up a
-                ' second after its answer is showing again.
-                If TypeOf f Is pD AndAlso passwordAnswered.ContainsKey(f) AndAlso Now < passwordAnswered(f).AddSeconds(1) Then
-                    Continue For
-                End If
                 If TypeOf f Is pD Then
+                    hooked.Add(f)
                     f.BeginInvoke(Sub()
-                                      CType(f, pD).TextBox1.Text = Password
-                                      CType(f, pD).btnOK.Focus()
+                                      AddHandler f.VisibleChanged, Sub() If f.Visible Then AnswerPassword(CType(f, pD))
+                                      AnswerPassword(CType(f, pD))
                                   End Sub)
-                    ' Mono keeps one caret for all threads and can draw it from another thread as
-                    ' the dialog closes: the box lets it go first, then the dialog closes.
-                    Threading.Thread.Sleep(300)
-                    f.BeginInvoke(Sub() f.DialogResult = DialogResult.OK)
-                    passwordAnswered(f) = Now
                 Else
                     Dim reply As Action = DialogReply(f)
                     If reply IsNot Nothing Then
@@ -124,6 +128,30 @@ Friend Module Ui
             Next
         Catch ex As Exception
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' On the dialog's thread: types Password (or, with Nothing, cancels) and closes the dialog in two
+    ''' steps. Mono keeps one caret for all threads and can draw it from another thread as the dialog
+    ''' closes: the box lets it go first, then the dialog closes.
+    ''' </summary>
+    Private Sub AnswerPassword(ByVal d As pD)
+        SyncLock PasswordDialogs
+            PasswordDialogs.Add(d)
+        End SyncLock
+        Dim typed As Boolean = False
+        Dim steps As New Timer With {.Interval = 300}
+        AddHandler steps.Tick, Sub()
+                                   If Not typed Then
+                                       d.TextBox1.Text = Password
+                                       d.btnOK.Focus()
+                                       typed = True
+                                   Else
+                                       steps.Dispose()
+                                       d.DialogResult = If(Password Is Nothing, DialogResult.Cancel, DialogResult.OK)
+                                   End If
+                               End Sub
+        steps.Start()
     End Sub
 
     ''' <summary>The open forms of all threads, taken while none opens or closes.</summary>
