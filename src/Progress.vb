@@ -222,6 +222,8 @@ Public Class Progress
         End If
     End Sub
     Private Sub HideWorker_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles HideWorker.RunWorkerCompleted
+        ' Enabled again before anything closes it: Mono does not close a disabled form.
+        Enabled = True
         blDone = True
     End Sub
     Private Function IsInsideFolder(ByVal folder As String, ByVal target As String) As Boolean
@@ -359,10 +361,12 @@ Public Class Progress
         End If
     End Sub
     Private Sub ExtractWorker_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles ExtractWorker.RunWorkerCompleted
+        Enabled = True
         blEdone = True
         ExtractFinished = True
     End Sub
     Private Sub FolderHideWorker_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles FolderHideWorker.RunWorkerCompleted
+        Enabled = True
         Veil.Enabled = True
         bg.Enabled = True
         Veil.BringToFront()

@@ -177,6 +177,10 @@ Public Class Veil
 
                     ' Busy from the start, so that no tick starts the next file before this one is read.
                     Progress.blDone = False
+                    ' Disabled while its worker runs, as Me and bg are: under Mono a dialog shown by the
+                    ' worker disables and enables every enabled form from the worker's thread, and so
+                    ' repainted Progress there beside this thread's own repaints.
+                    Progress.Enabled = False
                     Progress.HideWorker.RunWorkerAsync()
                     ' The index advances only after RunWorkerAsync returns. If that call throws,
                     ' the empty Catch leaves intlst unchanged and the same file is tried again on
@@ -285,6 +289,7 @@ Public Class Veil
                     Progress.ExtractHostPath = txtExtract.Text
                     Progress.ProgressBar1.Maximum = 100
                     Progress.blEdone = False
+                    Progress.Enabled = False
                     Progress.ExtractWorker.RunWorkerAsync()
                     intElst += 1
 
@@ -373,6 +378,7 @@ Public Class Veil
                     Progress.ExtractHostPath = txtExtract.Text
                     Progress.ProgressBar1.Maximum = 100
                     Progress.blEdone = False
+                    Progress.Enabled = False
                     Progress.ExtractWorker.RunWorkerAsync()
                     intElst += 1
                 Catch ex As Exception
@@ -446,6 +452,7 @@ Public Class Veil
                     Progress.ProgressBar2.Maximum = 0
                     Progress.ProgressBar1.Maximum = 100
                     Progress.blEdone = False
+                    Progress.Enabled = False
                     Progress.ExtractWorker.RunWorkerAsync()
                     intflst += 1
 
@@ -586,6 +593,7 @@ Public Class Veil
         ' The bar belongs to this thread, so it is set here and not in the worker.
         Progress.ProgressBar2.Maximum = CInt(My.Computer.FileSystem.GetFiles(Progress.FolderPath).Count / 100000)
         Progress.FolderHostPath = txtHFolder.Text
+        Progress.Enabled = False
         Progress.FolderHideWorker.RunWorkerAsync()
 
     End Sub
