@@ -28,6 +28,32 @@ Friend Module Ui
 
     Private work As New Concurrent.BlockingCollection(Of Action)
     Private uiThread As Threading.Thread
+    Private context As UiContext
+
+    ''' <summary>
+    ''' The UI thread's synchronization context: Windows Forms' own, which brings the workers'
+    ''' completions back, with a count of the workers whose DoWork is running.
+    ''' </summary>
+    Private Class UiContext
+        Inherits Threading.SynchronizationContext
+        Private ReadOnly forms As New WindowsFormsSynchronizationContext()
+        Public Running As Integer
+        Public Overrides Sub Post(ByVal d As Threading.SendOrPostCallback, ByVal state As Object)
+            forms.Post(d, state)
+        End Sub
+        Public Overrides Sub Send(ByVal d As Threading.SendOrPostCallback, ByVal state As Object)
+            forms.Send(d, state)
+        End Sub
+        Public Overrides Sub OperationStarted()
+            Threading.Interlocked.Increment(Running)
+        End Sub
+        Public Overrides Sub OperationCompleted()
+            Threading.Interlocked.Decrement(Running)
+        End Sub
+        Public Overrides Function CreateCopy() As Threading.SynchronizationContext
+            Return Me
+        End Function
+    End Class
 
     ''' <summary>
     ''' Runs test on the one UI thread of the run: under Mono the Windows Forms synchronization
@@ -37,8 +63,11 @@ Friend Module Ui
         If uiThread Is Nothing Then
             Dim ready As New Threading.ManualResetEventSlim
             uiThread = New Threading.Thread(Sub()
-                                                ' As Application.Run does for the program's own thread.
-                                                Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+                                                ' As Application.Run does for the program's own thread. The
+                                                ' controls made on it later keep this context.
+                                                context = New UiContext()
+                                                Threading.SynchronizationContext.SetSynchronizationContext(context)
+                                                WindowsFormsSynchronizationContext.AutoInstall = False
                                                 ready.Set()
                                                 For Each item As Action In work.GetConsumingEnumerable()
                                                     item()
@@ -192,14 +221,20 @@ Friend Module Ui
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
     End Sub
 
-    ''' <summary>Pumps the UI thread's messages until done holds, for at most a minute.</summary>
+    ''' <summary>
+    ''' Pumps the UI thread's messages until done holds, for at most a minute. Under Mono, text drawn
+    ''' or measured on two threads at once corrupts memory, and a worker builds and shows its dialogs
+    ''' itself: the UI thread waits while a worker runs.
+    ''' </summary>
     Public Sub WaitFor(ByVal done As Func(Of Boolean))
         Dim until As Date = Now.AddMinutes(1)
         Do Until done()
             If Now > until Then
                 Assert.True(False, "Timed out. Messages: " & String.Join(" | ", Messages))
             End If
-            Application.DoEvents()
+            If Threading.Volatile.Read(context.Running) = 0 Then
+                Application.DoEvents()
+            End If
             Threading.Thread.Sleep(5)
         Loop
     End Sub
