@@ -29,6 +29,18 @@ Friend Module Ui
     Private work As New Concurrent.BlockingCollection(Of Action)
     Private uiThread As Threading.Thread
     Private context As UiContext
+    ''' <summary>Held by the UI thread while it pumps messages.</summary>
+    Private ReadOnly pumping As New Object
+    ''' <summary>
+    ''' Set on the UI thread, and so on each worker that it starts: a worker's thread takes pumping
+    ''' before its DoWork begins, so it does not begin beside the rest of the pump that started it.
+    ''' </summary>
+    Private ReadOnly startedByUi As New Threading.AsyncLocal(Of Boolean)(Sub(e)
+                                                                            If e.ThreadContextChanged AndAlso e.CurrentValue Then
+                                                                                SyncLock pumping
+                                                                                End SyncLock
+                                                                            End If
+                                                                        End Sub)
 
     ''' <summary>
     ''' The UI thread's synchronization context: Windows Forms' own, which brings the workers'
@@ -68,6 +80,7 @@ Friend Module Ui
                                                 context = New UiContext()
                                                 Threading.SynchronizationContext.SetSynchronizationContext(context)
                                                 WindowsFormsSynchronizationContext.AutoInstall = False
+                                                startedByUi.Value = True
                                                 ready.Set()
                                                 For Each item As Action In work.GetConsumingEnumerable()
                                                     item()
@@ -224,7 +237,8 @@ Friend Module Ui
     ''' <summary>
     ''' Pumps the UI thread's messages until done holds, for at most a minute. Under Mono, text drawn
     ''' or measured on two threads at once corrupts memory, and a worker builds and shows its dialogs
-    ''' itself: the UI thread waits while a worker runs.
+    ''' itself: the UI thread waits while a worker runs, and a worker waits for the pump that started
+    ''' it to end.
     ''' </summary>
     Public Sub WaitFor(ByVal done As Func(Of Boolean))
         Dim until As Date = Now.AddMinutes(1)
@@ -233,7 +247,9 @@ Friend Module Ui
                 Assert.True(False, "Timed out. Messages: " & String.Join(" | ", Messages))
             End If
             If Threading.Volatile.Read(context.Running) = 0 Then
-                Application.DoEvents()
+                SyncLock pumping
+                    Application.DoEvents()
+                End SyncLock
             End If
             Threading.Thread.Sleep(5)
         Loop
