@@ -34,10 +34,12 @@ Public Class LoadName
     ''' <summary>
     ''' Each entry, in the order in which it stands in the carrier: its name (a file's without
     ''' ".veil"), its bytes (a file's encrypted bytes, a folder's segment of files) and its whole
-    ''' text from the first marker to the last.
+    ''' text from the first marker to the last. The carrier is read one character a byte, so that the
+    ''' bytes come back unchanged whatever the default code page; names are written with
+    ''' Encoding.Default.
     ''' </summary>
     Private Function ReadEntries(ByVal hBytes() As Byte) As List(Of Object())
-        Dim s As String = System.Text.Encoding.Default.GetString(hBytes)
+        Dim s As String = System.Text.Encoding.GetEncoding(28591).GetString(hBytes)
         Dim entries As New List(Of Object())
         Dim p As Integer = 0
         Do
@@ -55,7 +57,7 @@ Public Class LoadName
             Dim mid As Integer = s.LastIndexOf(If(blFile, "%^&*_+|-=\", "+$@#^&*$(%"), last, StringComparison.Ordinal)
             Dim name As String = s.Substring(mid + 10, last - mid - 10)
             Dim body As String = s.Substring(first + 10 + name.Length, mid - first - 10 - name.Length)
-            entries.Add(New Object() {If(blFile, name.Remove(name.Length - 5), name), System.Text.Encoding.Default.GetBytes(body), s.Substring(first, last + 10 - first)})
+            entries.Add(New Object() {System.Text.Encoding.Default.GetString(System.Text.Encoding.GetEncoding(28591).GetBytes(If(blFile, name.Remove(name.Length - 5), name))), System.Text.Encoding.GetEncoding(28591).GetBytes(body), s.Substring(first, last + 10 - first)})
             p = last + 10
         Loop
         Return entries

@@ -74,7 +74,7 @@ Public Class Progress
     End Sub
     Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
         Try
-            Dim p As Integer = CInt((My.Computer.FileSystem.GetFileInfo(FolderHostPath).Length - HiLen) / 100000)
+            Dim p As Integer = CInt((My.Computer.FileSystem.GetFileInfo(FolderHostPath).Length - hHilen) / 100000)
             FilePercentLabel.Text = (p * 100) / ((My.Computer.FileSystem.GetFileInfo(FolderFilePath).Length) / 100000)
             FilePercentLabel.Text = round(FilePercentLabel.Text)
 
@@ -123,7 +123,7 @@ Public Class Progress
         Dim hBytes() As Byte = hbr.ReadBytes(CInt(hs.Length))
 
         Dim s As String = cs(hBytes)
-        If s.LastIndexOf("!@#$|+_-=\" & FilePath.Remove(0, FilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)) > -1 And s.LastIndexOf("%^&*_+|-=\" & FilePath.Remove(0, FilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)) > -1 Then
+        If s.LastIndexOf("!@#$|+_-=\" & cs(System.Text.Encoding.Default.GetBytes(FilePath.Remove(0, FilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)))) > -1 And s.LastIndexOf("%^&*_+|-=\" & cs(System.Text.Encoding.Default.GetBytes(FilePath.Remove(0, FilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)))) > -1 Then
             'file is existed, show error message and decrypt
             hs.Close()
             fs.Close()
@@ -231,8 +231,12 @@ Public Class Progress
         Dim fullPath As String = Path.GetFullPath(target)
         Return fullPath.StartsWith(basePath, StringComparison.OrdinalIgnoreCase)
     End Function
+    ''' <summary>
+    ''' The carrier's bytes as text, one character a byte, so that text taken from it gives the same
+    ''' bytes back whatever the default code page. Names are written with Encoding.Default.
+    ''' </summary>
     Private Function cs(ByVal byteArray As Byte()) As String
-        Dim enc As System.Text.Encoding = System.Text.Encoding.Default
+        Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(28591)
         Dim s As String = enc.GetString(byteArray)
         Return s
     End Function
@@ -266,27 +270,30 @@ Public Class Progress
                     getname = s.Substring((s.LastIndexOf("%^&*_+|-=2") + 10), (s.LastIndexOf("@$^*+_|\-3") - s.LastIndexOf("%^&*_+|-=2") - 10))
                     Dim sx As String = s.Substring(0, s.LastIndexOf(getname))
                     Dim s1 As String = sx.Substring((sx.LastIndexOf("!@#$|+_-=1" & getname) + 10 + getname.Length), (sx.LastIndexOf("%^&*_+|-=2") - sx.LastIndexOf("!@#$|+_-=1" & getname) - 10 - getname.Length))
-                    Dim s1Bytes() As Byte = System.Text.Encoding.Default.GetBytes(s1)
+                    Dim s1Bytes() As Byte = System.Text.Encoding.GetEncoding(28591).GetBytes(s1)
                     eLen = CType(s1Bytes.Length / 10000, UInt64)
-                    Dim uR As String = ExtractPath & IO.Path.DirectorySeparatorChar & getname
+                    Dim uR As String = ExtractPath & IO.Path.DirectorySeparatorChar & System.Text.Encoding.Default.GetString(System.Text.Encoding.GetEncoding(28591).GetBytes(getname))
                     If Not IsInsideFolder(ExtractPath, uR) Then
                         di.Delete(True)
                         Exit Sub
                     End If
                     Dim fs As New FileStream(uR, FileMode.OpenOrCreate)
-                    fs.Position = fs.Length
-                    Dim c As UInt64 = 0
-                    For i As UInt64 = 0 To CDbl(s1Bytes.Length / 10000)
-                        If (c + 10000) > s1Bytes.Length Then
-                            fs.Write(s1Bytes, c, CInt(s1Bytes.Length - c))
-                            c = c + (s1Bytes.Length - c)
-                        Else
-                            fs.Write(s1Bytes, c, 10000)
-                            c = c + 10000
-                        End If
-                        p12v = CInt(i)
-                    Next
-                    fs.Close()
+                    Try
+                        fs.Position = fs.Length
+                        Dim c As UInt64 = 0
+                        For i As UInt64 = 0 To CDbl(s1Bytes.Length / 10000)
+                            If (c + 10000) > s1Bytes.Length Then
+                                fs.Write(s1Bytes, c, CInt(s1Bytes.Length - c))
+                                c = c + (s1Bytes.Length - c)
+                            Else
+                                fs.Write(s1Bytes, c, 10000)
+                                c = c + 10000
+                            End If
+                            p12v = CInt(i)
+                        Next
+                    Finally
+                        fs.Close()
+                    End Try
                     FileEnc.Eod(uR, uR.Remove(uR.LastIndexOf("."), 5), FileEnc.CreateKey(pw), FileEnc.CreateIV(pw), FileEnc.CryptoAction.ActionDecrypt)
                     If FileEnc.blFail Then
                         di.Delete(True)
@@ -327,19 +334,22 @@ Public Class Progress
                         Exit Sub
                     End If
                 End If
-                fs.Position = fs.Length
-                Dim c As UInt64 = 0
-                For i As UInt64 = 0 To CDbl(fBytes.Length / 10000)
-                    If (c + 10000) > fBytes.Length Then
-                        fs.Write(fBytes, c, CInt(fBytes.Length - c))
-                        c = c + (fBytes.Length - c)
-                    Else
-                        fs.Write(fBytes, c, 10000)
-                        c = c + 10000
-                    End If
-                    p12v = CInt(i)
-                Next
-                fs.Close()
+                Try
+                    fs.Position = fs.Length
+                    Dim c As UInt64 = 0
+                    For i As UInt64 = 0 To CDbl(fBytes.Length / 10000)
+                        If (c + 10000) > fBytes.Length Then
+                            fs.Write(fBytes, c, CInt(fBytes.Length - c))
+                            c = c + (fBytes.Length - c)
+                        Else
+                            fs.Write(fBytes, c, 10000)
+                            c = c + 10000
+                        End If
+                        p12v = CInt(i)
+                    Next
+                Finally
+                    fs.Close()
+                End Try
                 FileEnc.Eod(ExtractPath, ExtractPath.Remove(ExtractPath.LastIndexOf("."), 5), FileEnc.CreateKey(pw), FileEnc.CreateIV(pw), FileEnc.CryptoAction.ActionDecrypt)
                 If FileEnc.blFail Then
                     Dim wx As New IO.FileInfo(ExtractPath)

@@ -65,18 +65,27 @@ Public Class ExtractTests
                End Sub)
     End Sub
 
-    <Fact>
-    Public Sub ExtractingAllWritesEverythingAndLeavesTheCarrierAsItWas()
-        Ui.Run(Sub()
-                   Dim carrier As String = OpenSample()
-                   ' With a file selected, the folder is set aside and extracted after the files.
-                   Dim target As String = Extract(True, 0)
-                   Assert.Equal(Ui.Sample(120000, 0), File.ReadAllBytes(Path.Combine(target, "a.dat")))
-                   Assert.Equal(Ui.Sample(900, 200), File.ReadAllBytes(Path.Combine(target, "b.doc")))
-                   Assert.Equal(Ui.Sample(2000, 3), File.ReadAllBytes(Path.Combine(target, "docs", "x.dat")))
-                   Assert.Equal(Ui.Sample(3000, 50), File.ReadAllBytes(carrier))
-                   Assert.Empty(Names)
-               End Sub)
+    <Theory>
+    <InlineData(1252)>
+    <InlineData(65001)>
+    Public Sub ExtractingAllWritesEverythingAndLeavesTheCarrierAsItWas(ByVal codePage As Integer)
+        ' The system's default code page; Mono takes it from the locale, mostly UTF-8.
+        Dim defaultEncoding As Reflection.FieldInfo = GetType(Text.Encoding).GetField("defaultEncoding", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
+        defaultEncoding.SetValue(Nothing, Text.Encoding.GetEncoding(codePage))
+        Try
+            Ui.Run(Sub()
+                       Dim carrier As String = OpenSample()
+                       ' With a file selected, the folder is set aside and extracted after the files.
+                       Dim target As String = Extract(True, 0)
+                       Assert.Equal(Ui.Sample(120000, 0), File.ReadAllBytes(Path.Combine(target, "a.dat")))
+                       Assert.Equal(Ui.Sample(900, 200), File.ReadAllBytes(Path.Combine(target, "b.doc")))
+                       Assert.Equal(Ui.Sample(2000, 3), File.ReadAllBytes(Path.Combine(target, "docs", "x.dat")))
+                       Assert.Equal(Ui.Sample(3000, 50), File.ReadAllBytes(carrier))
+                       Assert.Empty(Names)
+                   End Sub)
+        Finally
+            defaultEncoding.SetValue(Nothing, Nothing)
+        End Try
     End Sub
 
     <Fact>
