@@ -1,5 +1,3 @@
-Imports System.IO
-
 Public Class Progress
     Private p12v As Integer
     Private hHilen As UInt64

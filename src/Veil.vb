@@ -1,5 +1,3 @@
-Imports Microsoft.Win32
-
 Public Class Veil
     Dim intlst As Integer
     Dim blOne As Boolean = False
