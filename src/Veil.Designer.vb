@@ -52,7 +52,7 @@ Partial Class Veil
         Me.cbE = New System.Windows.Forms.CheckBox()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.txtExtract = New System.Windows.Forms.TextBox()
-        Me.Button3 = New System.Windows.Forms.Button()
+        Me.btnExtract = New System.Windows.Forms.Button()
         Me.btnBrowse3 = New System.Windows.Forms.Button()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.btnBrowse4 = New System.Windows.Forms.Button()
@@ -313,7 +313,7 @@ Partial Class Veil
         Me.pExtract.Controls.Add(Me.cbE)
         Me.pExtract.Controls.Add(Me.Label3)
         Me.pExtract.Controls.Add(Me.txtExtract)
-        Me.pExtract.Controls.Add(Me.Button3)
+        Me.pExtract.Controls.Add(Me.btnExtract)
         Me.pExtract.Controls.Add(Me.btnBrowse3)
         Me.pExtract.Controls.Add(Me.Label4)
         Me.pExtract.Controls.Add(Me.btnBrowse4)
@@ -367,14 +367,14 @@ Partial Class Veil
         Me.txtExtract.Size = New System.Drawing.Size(500, 20)
         Me.txtExtract.TabIndex = 18
         '
-        'Button3
+        'btnExtract
         '
-        Me.Button3.Location = New System.Drawing.Point(428, 84)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(75, 23)
-        Me.Button3.TabIndex = 23
-        Me.Button3.Text = "Extract IT"
-        Me.Button3.UseVisualStyleBackColor = True
+        Me.btnExtract.Location = New System.Drawing.Point(428, 84)
+        Me.btnExtract.Name = "btnExtract"
+        Me.btnExtract.Size = New System.Drawing.Size(75, 23)
+        Me.btnExtract.TabIndex = 23
+        Me.btnExtract.Text = "Extract IT"
+        Me.btnExtract.UseVisualStyleBackColor = True
         '
         'btnBrowse3
         '
@@ -468,7 +468,7 @@ Partial Class Veil
     Friend WithEvents cbE As System.Windows.Forms.CheckBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents txtExtract As System.Windows.Forms.TextBox
-    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents btnExtract As System.Windows.Forms.Button
     Friend WithEvents btnBrowse3 As System.Windows.Forms.Button
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents btnBrowse4 As System.Windows.Forms.Button

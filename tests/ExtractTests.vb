@@ -32,7 +32,7 @@ Public Class ExtractTests
         v.cbE.Checked = all
         v.lstEFile.ClearSelected()
         v.lstEFile.SetSelected(selected, True)
-        v.Button3.PerformClick()
+        v.btnExtract.PerformClick()
         Ui.WaitFor(Function() v.Enabled AndAlso Not v.Timer2.Enabled AndAlso Not v.Timer5.Enabled)
         Return target
     End Function
