@@ -148,8 +148,8 @@ Public Class Progress
         Next
         Dim by As Byte() = System.Text.Encoding.Default.GetBytes("%^&*_+|-=\")
         hs.Write(by, 0, by.Length)
-        Dim abc As Byte() = System.Text.Encoding.Default.GetBytes(FilePath.Remove(0, FilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "@$^*+_|\-=")
-        hs.Write(abc, 0, abc.Length)
+        Dim byEnd As Byte() = System.Text.Encoding.Default.GetBytes(FilePath.Remove(0, FilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "@$^*+_|\-=")
+        hs.Write(byEnd, 0, byEnd.Length)
         hs.Close()
         fs.Close()
         Veil.WriteRegH()
@@ -165,8 +165,8 @@ Public Class Progress
             Dim files As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(FolderPath)
             Dim hs As New FileStream(FolderHostPath, FileMode.Open)
             hs.Position = hs.Length
-            Dim abx As Byte() = System.Text.Encoding.Default.GetBytes(")+^(&*$#!@" & FolderPath.Remove(0, FolderPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1))
-            hs.Write(abx, 0, abx.Length)
+            Dim byFolderTitle As Byte() = System.Text.Encoding.Default.GetBytes(")+^(&*$#!@" & FolderPath.Remove(0, FolderPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1))
+            hs.Write(byFolderTitle, 0, byFolderTitle.Length)
             hs.Position = hs.Length
             For Each fName As String In files
 
@@ -185,8 +185,8 @@ Public Class Progress
                 Dim fs As New FileStream(FolderFilePath, FileMode.Open)
                 Dim br As BinaryReader = New BinaryReader(fs)
                 Dim fBytes() As Byte = br.ReadBytes(CInt(fs.Length))
-                Dim bs As Byte() = System.Text.Encoding.Default.GetBytes("!@#$|+_-=1" & FolderFilePath.Remove(0, FolderFilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1))
-                hs.Write(bs, 0, bs.Length)
+                Dim byTitle As Byte() = System.Text.Encoding.Default.GetBytes("!@#$|+_-=1" & FolderFilePath.Remove(0, FolderFilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1))
+                hs.Write(byTitle, 0, byTitle.Length)
                 hs.Position = hs.Length
                 Dim c As UInt64 = 0
                 For i As UInt64 = 0 To CDbl(fBytes.Length / 10000)
@@ -201,17 +201,17 @@ Public Class Progress
                 Next
                 Dim by As Byte() = System.Text.Encoding.Default.GetBytes("%^&*_+|-=2")
                 hs.Write(by, 0, by.Length)
-                Dim abc As Byte() = System.Text.Encoding.Default.GetBytes(FolderFilePath.Remove(0, FolderFilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "@$^*+_|\-3")
-                hs.Write(abc, 0, abc.Length)
+                Dim byEnd As Byte() = System.Text.Encoding.Default.GetBytes(FolderFilePath.Remove(0, FolderFilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "@$^*+_|\-3")
+                hs.Write(byEnd, 0, byEnd.Length)
 
                 fs.Close()
                 Veil.WriteRegH()
                 FileEnc.Eod(FolderFilePath, FolderFilePath.Remove(FolderFilePath.LastIndexOf("."), 5), FileEnc.CreateKey(pw), FileEnc.CreateIV(pw), FileEnc.CryptoAction.ActionDecrypt)
             Next
-            Dim by1x As Byte() = System.Text.Encoding.Default.GetBytes("+$@#^&*$(%")
-            hs.Write(by1x, 0, by1x.Length)
-            Dim by2x As Byte() = System.Text.Encoding.Default.GetBytes(FolderPath.Remove(0, FolderPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "$%@^&*!)(^")
-            hs.Write(by2x, 0, by2x.Length)
+            Dim byFolderMid As Byte() = System.Text.Encoding.Default.GetBytes("+$@#^&*$(%")
+            hs.Write(byFolderMid, 0, byFolderMid.Length)
+            Dim byFolderEnd As Byte() = System.Text.Encoding.Default.GetBytes(FolderPath.Remove(0, FolderPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "$%@^&*!)(^")
+            hs.Write(byFolderEnd, 0, byFolderEnd.Length)
 
             hs.Close()
             If DeleteFolderAfter Then
