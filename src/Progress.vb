@@ -1,6 +1,6 @@
 Public Class Progress
-    Private p12v As Integer
-    Private hHilen As UInt64
+    Private ePos As Integer
+    Private folderHiLen As UInt64
     Public FilePath As String
     Public HostPath As String
     Public HiLen As UInt64
@@ -59,7 +59,7 @@ Public Class Progress
                 Me.BringToFront()
                 bl3 = True
             End If
-            FilePercentLabel.Text = (p12v * 100) / eLen
+            FilePercentLabel.Text = (ePos * 100) / eLen
             FilePercentLabel.Text = round(FilePercentLabel.Text)
             ProgressBar2.Value += FilePercentLabel.Text - ProgressBar1.Value
             ProgressBar1.Value = FilePercentLabel.Text
@@ -72,7 +72,7 @@ Public Class Progress
     End Sub
     Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
         Try
-            Dim p As Integer = CInt((My.Computer.FileSystem.GetFileInfo(FolderHostPath).Length - hHilen) / 100000)
+            Dim p As Integer = CInt((My.Computer.FileSystem.GetFileInfo(FolderHostPath).Length - folderHiLen) / 100000)
             FilePercentLabel.Text = (p * 100) / ((My.Computer.FileSystem.GetFileInfo(FolderFilePath).Length) / 100000)
             FilePercentLabel.Text = round(FilePercentLabel.Text)
 
@@ -120,8 +120,8 @@ Public Class Progress
         Dim hbr As BinaryReader = New BinaryReader(hs)
         Dim hBytes() As Byte = hbr.ReadBytes(CInt(hs.Length))
 
-        Dim s As String = cs(hBytes)
-        If s.LastIndexOf("!@#$|+_-=\" & cs(System.Text.Encoding.Default.GetBytes(FilePath.Remove(0, FilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)))) > -1 And s.LastIndexOf("%^&*_+|-=\" & cs(System.Text.Encoding.Default.GetBytes(FilePath.Remove(0, FilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)))) > -1 Then
+        Dim s As String = CarrierText(hBytes)
+        If s.LastIndexOf("!@#$|+_-=\" & CarrierText(System.Text.Encoding.Default.GetBytes(FilePath.Remove(0, FilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)))) > -1 And s.LastIndexOf("%^&*_+|-=\" & CarrierText(System.Text.Encoding.Default.GetBytes(FilePath.Remove(0, FilePath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)))) > -1 Then
             'file is existed, show error message and decrypt
             hs.Close()
             fs.Close()
@@ -180,7 +180,7 @@ Public Class Progress
                 'hide
                 FileEnc.Eod(FolderFilePath, FolderFilePath & ".veil", FileEnc.CreateKey(pw), FileEnc.CreateIV(pw), FileEnc.CryptoAction.ActionEncrypt)
                 FolderFilePath = FolderFilePath & ".veil"
-                hHilen = CType(My.Computer.FileSystem.GetFileInfo(FolderHostPath).Length, UInt64)
+                folderHiLen = CType(My.Computer.FileSystem.GetFileInfo(FolderHostPath).Length, UInt64)
 
                 Dim fs As New FileStream(FolderFilePath, FileMode.Open)
                 Dim br As BinaryReader = New BinaryReader(fs)
@@ -233,7 +233,7 @@ Public Class Progress
     ''' The carrier's bytes as text, one character a byte, so that text taken from it gives the same
     ''' bytes back whatever the default code page. Names are written with Encoding.Default.
     ''' </summary>
-    Private Function cs(ByVal byteArray As Byte()) As String
+    Private Function CarrierText(ByVal byteArray As Byte()) As String
         Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(28591)
         Dim s As String = enc.GetString(byteArray)
         Return s
@@ -258,7 +258,7 @@ Public Class Progress
                 Dim pw As String = pD.TextBox1.Text
                 pD.allclear()
                 bl3 = False
-                Dim s As String = cs(fBytes)
+                Dim s As String = CarrierText(fBytes)
                 Do
                     If Veil.ReadRegE = 0 Then
                         Me.Close()
@@ -287,7 +287,7 @@ Public Class Progress
                                 fs.Write(s1Bytes, c, 10000)
                                 c = c + 10000
                             End If
-                            p12v = CInt(i)
+                            ePos = CInt(i)
                         Next
                     Finally
                         fs.Close()
@@ -303,7 +303,7 @@ Public Class Progress
                 Dim hs As New FileStream(ExtractHostPath, FileMode.Open)
                 Dim hbr As BinaryReader = New BinaryReader(hs)
                 Dim hBytes() As Byte = hbr.ReadBytes(CInt(hs.Length))
-                Dim rs As String = cs(hBytes)
+                Dim rs As String = CarrierText(hBytes)
                 lstIndex.Items.Add(rs.LastIndexOf(fLength))
                 lstELength.Items.Add(rs.LastIndexOf(fLength) + fLength.Length)
                 hs.Close()
@@ -343,7 +343,7 @@ Public Class Progress
                             fs.Write(fBytes, c, 10000)
                             c = c + 10000
                         End If
-                        p12v = CInt(i)
+                        ePos = CInt(i)
                     Next
                 Finally
                     fs.Close()
@@ -357,7 +357,7 @@ Public Class Progress
                 Dim hs As New FileStream(ExtractHostPath, FileMode.Open)
                 Dim hbr As BinaryReader = New BinaryReader(hs)
                 Dim hBytes() As Byte = hbr.ReadBytes(CInt(hs.Length))
-                Dim rs As String = cs(hBytes)
+                Dim rs As String = CarrierText(hBytes)
                 lstIndex.Items.Add(rs.LastIndexOf(fLength))
                 lstELength.Items.Add(rs.LastIndexOf(fLength) + fLength.Length)
                 hs.Close()
