@@ -136,7 +136,7 @@ Public Class Progress
         hs.Write(byTitle, 0, byTitle.Length)
         hs.Position = hs.Length
         Dim c As UInt64 = 0
-        For i As UInt64 = 0 To CDbl(fBytes.Length / 10000)
+        For i As UInt64 = 0 To fBytes.Length / 10000
             If (c + 10000) > fBytes.Length Then
                 hs.Write(fBytes, c, CInt(fBytes.Length - c))
                 c = c + (fBytes.Length - c)
@@ -180,7 +180,7 @@ Public Class Progress
                 'hide
                 FileEnc.Eod(FolderFilePath, FolderFilePath & ".veil", FileEnc.CreateKey(pw), FileEnc.CreateIV(pw), FileEnc.CryptoAction.ActionEncrypt)
                 FolderFilePath = FolderFilePath & ".veil"
-                folderHiLen = CType(My.Computer.FileSystem.GetFileInfo(FolderHostPath).Length, UInt64)
+                folderHiLen = My.Computer.FileSystem.GetFileInfo(FolderHostPath).Length
 
                 Dim fs As New FileStream(FolderFilePath, FileMode.Open)
                 Dim br As BinaryReader = New BinaryReader(fs)
@@ -189,7 +189,7 @@ Public Class Progress
                 hs.Write(byTitle, 0, byTitle.Length)
                 hs.Position = hs.Length
                 Dim c As UInt64 = 0
-                For i As UInt64 = 0 To CDbl(fBytes.Length / 10000)
+                For i As UInt64 = 0 To fBytes.Length / 10000
                     If (c + 10000) > fBytes.Length Then
                         hs.Write(fBytes, c, CInt(fBytes.Length - c))
                         c = c + (fBytes.Length - c)
@@ -234,9 +234,7 @@ Public Class Progress
     ''' bytes back whatever the default code page. Names are written with Encoding.Default.
     ''' </summary>
     Private Function CarrierText(ByVal byteArray As Byte()) As String
-        Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(28591)
-        Dim s As String = enc.GetString(byteArray)
-        Return s
+        Return System.Text.Encoding.GetEncoding(28591).GetString(byteArray)
     End Function
     Private Sub ExtractWorker_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles ExtractWorker.DoWork
         blEdone = False
@@ -269,7 +267,7 @@ Public Class Progress
                     Dim sx As String = s.Substring(0, s.LastIndexOf(getname))
                     Dim s1 As String = sx.Substring((sx.LastIndexOf("!@#$|+_-=1" & getname) + 10 + getname.Length), (sx.LastIndexOf("%^&*_+|-=2") - sx.LastIndexOf("!@#$|+_-=1" & getname) - 10 - getname.Length))
                     Dim s1Bytes() As Byte = System.Text.Encoding.GetEncoding(28591).GetBytes(s1)
-                    eLen = CType(s1Bytes.Length / 10000, UInt64)
+                    eLen = s1Bytes.Length / 10000
                     Dim uR As String = ExtractPath & IO.Path.DirectorySeparatorChar & System.Text.Encoding.Default.GetString(System.Text.Encoding.GetEncoding(28591).GetBytes(getname))
                     If Not IsInsideFolder(ExtractPath, uR) Then
                         di.Delete(True)
@@ -279,7 +277,7 @@ Public Class Progress
                     Try
                         fs.Position = fs.Length
                         Dim c As UInt64 = 0
-                        For i As UInt64 = 0 To CDbl(s1Bytes.Length / 10000)
+                        For i As UInt64 = 0 To s1Bytes.Length / 10000
                             If (c + 10000) > s1Bytes.Length Then
                                 fs.Write(s1Bytes, c, CInt(s1Bytes.Length - c))
                                 c = c + (s1Bytes.Length - c)
@@ -287,7 +285,7 @@ Public Class Progress
                                 fs.Write(s1Bytes, c, 10000)
                                 c = c + 10000
                             End If
-                            ePos = CInt(i)
+                            ePos = i
                         Next
                     Finally
                         fs.Close()
@@ -319,7 +317,7 @@ Public Class Progress
                 Dim pw As String = pD.TextBox1.Text
                 pD.allclear()
                 bl3 = False
-                eLen = CType(fBytes.Length / 10000, UInt64)
+                eLen = fBytes.Length / 10000
                 Dim uR As String = ExtractPath.Remove(ExtractPath.LastIndexOf("."), 5)
                 Dim bpath As Boolean = My.Computer.FileSystem.FileExists(uR)
                 Dim fs As New FileStream(ExtractPath, FileMode.OpenOrCreate)
@@ -335,7 +333,7 @@ Public Class Progress
                 Try
                     fs.Position = fs.Length
                     Dim c As UInt64 = 0
-                    For i As UInt64 = 0 To CDbl(fBytes.Length / 10000)
+                    For i As UInt64 = 0 To fBytes.Length / 10000
                         If (c + 10000) > fBytes.Length Then
                             fs.Write(fBytes, c, CInt(fBytes.Length - c))
                             c = c + (fBytes.Length - c)
@@ -343,7 +341,7 @@ Public Class Progress
                             fs.Write(fBytes, c, 10000)
                             c = c + 10000
                         End If
-                        ePos = CInt(i)
+                        ePos = i
                     Next
                 Finally
                     fs.Close()
