@@ -76,11 +76,11 @@ Public Class LoadName
         End If
         Veil.lstEFile.Items.Clear()
         Veil.lstBytes.Items.Clear()
-        Veil.lstLength.Items.Clear()
+        Veil.lstText.Items.Clear()
         For Each entry As Object() In CType(e.Result, List(Of Object()))
             Veil.lstEFile.Items.Add(entry(0))
             Veil.lstBytes.Items.Add(entry(1))
-            Veil.lstLength.Items.Add(entry(2))
+            Veil.lstText.Items.Add(entry(2))
         Next
         Veil.Enabled = True
         bg.Enabled = True

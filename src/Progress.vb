@@ -18,7 +18,7 @@ Public Class Progress
     Public blClose As Boolean = False
     Public ExtractFinished As Boolean = False
     Public fBytes() As Byte
-    Public fLength As String
+    Public fText As String
     Public blAll As Boolean = False
     Public lstIndex As New ListBox
     Public lstELength As New ListBox
@@ -238,7 +238,7 @@ Public Class Progress
     End Function
     Private Sub ExtractWorker_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles ExtractWorker.DoWork
         blEdone = False
-        If Not fLength.Substring(0, 10) = "!@#$|+_-=\" And fLength.IndexOf(")+^(&*$#!@") > -1 Then
+        If Not fText.Substring(0, 10) = "!@#$|+_-=\" And fText.IndexOf(")+^(&*$#!@") > -1 Then
             Dim b As Boolean = My.Computer.FileSystem.DirectoryExists(ExtractPath)
             Dim di As New IO.DirectoryInfo(ExtractPath)
             If b Then
@@ -302,8 +302,8 @@ Public Class Progress
                 Dim hbr As BinaryReader = New BinaryReader(hs)
                 Dim hBytes() As Byte = hbr.ReadBytes(CInt(hs.Length))
                 Dim rs As String = CarrierText(hBytes)
-                lstIndex.Items.Add(rs.LastIndexOf(fLength))
-                lstELength.Items.Add(rs.LastIndexOf(fLength) + fLength.Length)
+                lstIndex.Items.Add(rs.LastIndexOf(fText))
+                lstELength.Items.Add(rs.LastIndexOf(fText) + fText.Length)
                 hs.Close()
             Else
                 Exit Sub
@@ -356,8 +356,8 @@ Public Class Progress
                 Dim hbr As BinaryReader = New BinaryReader(hs)
                 Dim hBytes() As Byte = hbr.ReadBytes(CInt(hs.Length))
                 Dim rs As String = CarrierText(hBytes)
-                lstIndex.Items.Add(rs.LastIndexOf(fLength))
-                lstELength.Items.Add(rs.LastIndexOf(fLength) + fLength.Length)
+                lstIndex.Items.Add(rs.LastIndexOf(fText))
+                lstELength.Items.Add(rs.LastIndexOf(fText) + fText.Length)
                 hs.Close()
                 'Write reg
                 Veil.WriteRegE()

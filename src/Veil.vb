@@ -12,7 +12,7 @@ Public Class Veil
     Public intflst As Integer
 
     Public lstBytes As New ListBox
-    Public lstLength As New ListBox
+    Public lstText As New ListBox
 
     Private bl As Boolean = True
     Private blM As Boolean = False
@@ -270,10 +270,10 @@ Public Class Veil
                     Progress.ProgressBar1.Value = 0
                     Progress.FilePercentLabel.Text = 0
 
-                    ' lstBytes and lstLength are indexed in parallel with lstEFile, so all three
+                    ' lstBytes and lstText are indexed in parallel with lstEFile, so all three
                     ' must be read with the same index.
                     Progress.fBytes = lstBytes.Items.Item(lstEFile.SelectedIndices.Item(intElst))
-                    Progress.fLength = lstLength.Items.Item(lstEFile.SelectedIndices.Item(intElst))
+                    Progress.fText = lstText.Items.Item(lstEFile.SelectedIndices.Item(intElst))
 
                     Progress.ExtractPath = txtTExtract.Text + strExtractF
 
@@ -363,7 +363,7 @@ Public Class Veil
                     Progress.FilePercentLabel.Text = 0
 
                     Progress.fBytes = lstBytes.Items.Item(intElst)
-                    Progress.fLength = lstLength.Items.Item(intElst)
+                    Progress.fText = lstText.Items.Item(intElst)
 
                     Progress.ExtractPath = txtTExtract.Text + (strExtractF)
 
@@ -436,7 +436,7 @@ Public Class Veil
                     Progress.FilePercentLabel.Text = 0
 
                     Progress.fBytes = lstBytes.Items.Item(lstF.Items.Item(intflst))
-                    Progress.fLength = lstLength.Items.Item(lstF.Items.Item(intflst))
+                    Progress.fText = lstText.Items.Item(lstF.Items.Item(intflst))
 
                     Progress.ExtractPath = txtTExtract.Text + (strExtractF)
 
