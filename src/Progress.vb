@@ -22,7 +22,7 @@ Public Class Progress
     Public blAll As Boolean = False
     Public lstIndex As New ListBox
     Public lstELength As New ListBox
-    Public bl3 As Boolean = True
+    Public blInFront As Boolean = True
     Private Function round(ByVal lblText As String) As String
         If lblText.IndexOf(".") > -1 Then
             If lblText.Substring(0, 2) = "99" Then
@@ -38,9 +38,9 @@ Public Class Progress
     End Function
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Try
-            If bl3 = False Then
+            If blInFront = False Then
                 Me.BringToFront()
-                bl3 = True
+                blInFront = True
             End If
             Dim p As Integer = CInt((My.Computer.FileSystem.GetFileInfo(HostPath).Length - HiLen) / 100000)
             FilePercentLabel.Text = (p * 100) / ((My.Computer.FileSystem.GetFileInfo(FilePath).Length) / 100000)
@@ -55,9 +55,9 @@ Public Class Progress
     End Sub
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         Try
-            If bl3 = False Then
+            If blInFront = False Then
                 Me.BringToFront()
-                bl3 = True
+                blInFront = True
             End If
             FilePercentLabel.Text = (ePos * 100) / eLen
             FilePercentLabel.Text = round(FilePercentLabel.Text)
@@ -102,7 +102,7 @@ Public Class Progress
                 FileEnc.Eod(FilePath, FilePath & ".veil", FileEnc.CreateKey(pD.TextBox1.Text), FileEnc.CreateIV(pD.TextBox1.Text), FileEnc.CryptoAction.ActionEncrypt)
                 FilePath = FilePath & ".veil"
                 pD.allclear()
-                bl3 = False
+                blInFront = False
             Else
                 Exit Sub
             End If
@@ -251,11 +251,11 @@ Public Class Progress
             di.Create()
             pD.ShowDialog()
             pD.TextBox1.Focus()
-            bl3 = False
+            blInFront = False
             If pD.DialogResult = Windows.Forms.DialogResult.OK Then
                 Dim pw As String = pD.TextBox1.Text
                 pD.allclear()
-                bl3 = False
+                blInFront = False
                 Dim s As String = CarrierText(fBytes)
                 Do
                     If Veil.ReadRegE = 0 Then
@@ -312,11 +312,11 @@ Public Class Progress
             ExtractPath += ".veil"
             pD.ShowDialog()
             pD.TextBox1.Focus()
-            bl3 = False
+            blInFront = False
             If pD.DialogResult = Windows.Forms.DialogResult.OK Then
                 Dim pw As String = pD.TextBox1.Text
                 pD.allclear()
-                bl3 = False
+                blInFront = False
                 eLen = fBytes.Length / 10000
                 Dim uR As String = ExtractPath.Remove(ExtractPath.LastIndexOf("."), 5)
                 Dim bpath As Boolean = My.Computer.FileSystem.FileExists(uR)

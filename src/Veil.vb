@@ -514,7 +514,7 @@ Public Class Veil
             Progress.blAll = True
             Progress.ProgressBar2.Maximum = lstEFile.Items.Count * 100
         Else
-            Progress.bl3 = False
+            Progress.blInFront = False
             blOne = True
             Progress.blAll = False
 
