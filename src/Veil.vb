@@ -1,7 +1,7 @@
 Public Class Veil
     Dim intlst As Integer
     Dim blOne As Boolean = False
-    Dim bl1 As Boolean = True
+    Dim blFoldersOnly As Boolean = True
     Dim intElst As Integer
     Dim lstF As New ListBox
 
@@ -250,10 +250,10 @@ Public Class Veil
                     End If
 
                     Dim strExtractF As String = lstEFile.Items.Item(lstEFile.SelectedIndices.Item(intElst)).ToString
-                    ' bl1 is True only when no selected name contains a dot. In any other case,
-                    ' names without a dot are set aside in lstF by their lstEFile index instead of
-                    ' being extracted here.
-                    If strExtractF.IndexOf(".") < 0 And bl1 = False Then
+                    ' blFoldersOnly is True only when no selected name contains a dot. In any other
+                    ' case, names without a dot are set aside in lstF by their lstEFile index instead
+                    ' of being extracted here.
+                    If strExtractF.IndexOf(".") < 0 And blFoldersOnly = False Then
                         lstF.Items.Add(lstEFile.SelectedIndices.Item(intElst))
                         intElst += 1
                         blShow = True
@@ -346,7 +346,7 @@ Public Class Veil
 
                     Dim strExtractF As String = lstEFile.Items.Item(intElst).ToString
 
-                    If strExtractF.IndexOf(".") < 0 And bl1 = False Then
+                    If strExtractF.IndexOf(".") < 0 And blFoldersOnly = False Then
                         lstF.Items.Add(intElst)
                         intElst += 1
                         blShow = True
@@ -490,12 +490,13 @@ Public Class Veil
         bg.Enabled = False
         Me.BringToFront()
 
-        bl1 = True
+        blFoldersOnly = True
 
-        ' bl1 is reset for each run and becomes False as soon as any selected name contains a dot.
+        ' blFoldersOnly is reset for each run and becomes False as soon as any selected name
+        ' contains a dot.
         For Each str As String In lstEFile.SelectedItems
             If str.IndexOf(".") > -1 Then
-                bl1 = False
+                blFoldersOnly = False
             End If
         Next
 
@@ -665,10 +666,10 @@ Public Class Veil
         Me.Enabled = False
         bg.Enabled = False
 
-        bl1 = True
+        blFoldersOnly = True
         For Each strF As String In lstEFile.SelectedItems
             If strF.IndexOf(".") > -1 Then
-                bl1 = False
+                blFoldersOnly = False
             End If
         Next
 
@@ -698,10 +699,10 @@ Public Class Veil
             Me.Enabled = False
             bg.Enabled = False
 
-            bl1 = True
+            blFoldersOnly = True
             For Each strF As String In lstEFile.SelectedItems
                 If strF.IndexOf(".") > -1 Then
-                    bl1 = False
+                    blFoldersOnly = False
                 End If
             Next
 
