@@ -36,16 +36,16 @@ Public Class Veil
 
         intlst = 0
 
-        Dim blCancel As Boolean
+        Dim blFound As Boolean
         Dim lstErrorF As New ListBox
         Dim blExist As Boolean
         Dim i As Integer
 
         For Each strF As String In lstFile.Items
 
-            blCancel = My.Computer.FileSystem.FileExists(strF)
+            blFound = My.Computer.FileSystem.FileExists(strF)
 
-            If blCancel = False Then
+            If blFound = False Then
                 ' IndexOf returns the first match, so a path listed twice records the same index
                 ' twice.
                 lstErrorF.Items.Add(lstFile.Items.IndexOf(strF))
@@ -474,8 +474,8 @@ Public Class Veil
             blExist = True
         End If
 
-        Dim blCancel As Boolean = My.Computer.FileSystem.FileExists(txtExtract.Text)
-        If blCancel = False Then
+        Dim blFound As Boolean = My.Computer.FileSystem.FileExists(txtExtract.Text)
+        If blFound = False Then
             MessageBox.Show(txtExtract.Text & " is not existed!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             btnBrowse5.Focus()
             blExist = True
@@ -536,8 +536,8 @@ Public Class Veil
 
         Dim blExist As Boolean = False
 
-        Dim blCancel As Boolean = My.Computer.FileSystem.DirectoryExists(txtFolder.Text)
-        If blCancel = False Then
+        Dim blFound As Boolean = My.Computer.FileSystem.DirectoryExists(txtFolder.Text)
+        If blFound = False Then
             MessageBox.Show(txtFolder.Text & " is not existed!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             txtFolder.Clear()
             blExist = True
