@@ -14,8 +14,8 @@ Public Class Veil
     Public lstBytes As New ListBox
     Public lstText As New ListBox
 
-    Private bl As Boolean = True
-    Private blM As Boolean = False
+    Private blRestoreStart As Boolean = True
+    Private blMinimizing As Boolean = False
     Private blStart As Boolean = True
 
     Private Sub btnHFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHFile.Click
@@ -926,8 +926,8 @@ Public Class Veil
 
     Private Sub pbMinimize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbMinimize.Click
         'Minimize
-        bl = True
-        blM = True
+        blRestoreStart = True
+        blMinimizing = True
         Timer3.Enabled = True
     End Sub
 
@@ -938,7 +938,7 @@ Public Class Veil
     Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
 
         If WindowState = FormWindowState.Normal Then
-            If blM = True Then
+            If blMinimizing = True Then
                 Me.Opacity -= 0.04
 
                 If bg.pb Then
@@ -949,15 +949,15 @@ Public Class Veil
 
                 If Me.Opacity = 0 Or Me.Opacity < 0.01 Then
                     WindowState = FormWindowState.Minimized
-                    blM = False
+                    blMinimizing = False
                 End If
             Else
-                ' When the window is restored, bl is still True from pbMinimize, so the first tick
-                ' starts from 0.01 and repaints before fading in.
-                If bl = True Then
+                ' When the window is restored, blRestoreStart is still True from pbMinimize, so the
+                ' first tick starts from 0.01 and repaints before fading in.
+                If blRestoreStart = True Then
                     Me.Opacity = 0.01
                     Me.Refresh()
-                    bl = False
+                    blRestoreStart = False
                 Else
 
                     Me.Opacity += 0.04
