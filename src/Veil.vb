@@ -631,8 +631,8 @@ Public Class Veil
 
     Private Sub btnBrowse5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse5.Click
         If FolderBrowser.ShowDialog = Windows.Forms.DialogResult.OK Then
-            ' The trailing separator is required: btnHFolder strips it off, and the substring check at
-            ' 489 depends on it.
+            ' The trailing separator is required: btnHFolder_Click strips it off, and its substring
+            ' check depends on it.
             txtFolder.Text = FolderBrowser.SelectedPath & IO.Path.DirectorySeparatorChar
         End If
     End Sub
