@@ -463,7 +463,7 @@ Public Class Veil
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExtract.Click
+    Private Sub btnExtract_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExtract.Click
 
         Dim blExist As Boolean = False
         FileEnc.blFail = False
