@@ -24,11 +24,12 @@ Module FileEnc
     End Function
 
     ''' <summary>
-    ''' Encrypts or decrypts strInputFile into strOutputFile and deletes strInputFile once done. A
-    ''' decryption that fails (a wrong password) sets blFail, removes the partial output and leaves
-    ''' the input to the caller.
+    ''' Encrypts or decrypts strInputFile into strOutputFile and deletes strInputFile once done.
+    ''' blFail reports this call alone: it is cleared as the call starts, and a decryption that fails
+    ''' (a wrong password) sets it, removes the partial output and leaves the input to the caller.
     ''' </summary>
     Public Sub Eod(ByVal strInputFile As String, ByVal strOutputFile As String, ByVal bytKey() As Byte, ByVal bytIV() As Byte, ByVal Direction As CryptoAction)
+        blFail = False
         Try
             Using cspAes As New RijndaelManaged(), fsInput As New FileStream(strInputFile, FileMode.Open, FileAccess.Read), fsOutput As New FileStream(strOutputFile, FileMode.Create, FileAccess.Write)
                 Dim transform As ICryptoTransform = If(Direction = CryptoAction.ActionEncrypt, cspAes.CreateEncryptor(bytKey, bytIV), cspAes.CreateDecryptor(bytKey, bytIV))

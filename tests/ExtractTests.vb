@@ -24,15 +24,19 @@ Public Class ExtractTests
         Return carrier
     End Function
 
-    ''' <summary>Extracts to target (a new folder by default) with Extract IT, and returns it.</summary>
-    Private Shared Function Extract(ByVal all As Boolean, ByVal selected As Integer, Optional ByVal target As String = Nothing) As String
+    ''' <summary>Extracts to target (a new folder by default) with Extract IT, or with a double-click on the list, and returns it.</summary>
+    Private Shared Function Extract(ByVal all As Boolean, ByVal selected As Integer, Optional ByVal target As String = Nothing, Optional ByVal byDoubleClick As Boolean = False) As String
         Dim v As Global.Veil.Veil = Ui.Forms.Veil
         target = If(target, Ui.NewFolder())
         v.txtTExtract.Text = target & Path.DirectorySeparatorChar
         v.cbE.Checked = all
         v.lstEFile.ClearSelected()
         v.lstEFile.SetSelected(selected, True)
-        v.btnExtract.PerformClick()
+        If byDoubleClick Then
+            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(v.lstEFile, {EventArgs.Empty})
+        Else
+            v.btnExtract.PerformClick()
+        End If
         Ui.WaitFor(Function() v.Enabled AndAlso Not v.Timer2.Enabled AndAlso Not v.Timer5.Enabled)
         Return target
     End Function
@@ -113,6 +117,21 @@ Public Class ExtractTests
                    Assert.Empty(Directory.GetFileSystemEntries(Extract(False, 1)))
                    Assert.Equal(": No more extraction left!", Ui.Messages.Last)
                    Assert.Equal(before, File.ReadAllBytes(carrier))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AfterAWrongPasswordTheRightOneByDoubleClickExtractsAndRemovesTheEntry()
+        Ui.Run(Sub()
+                   Dim carrier As String = OpenSample()
+                   Ui.Password = "wrong"
+                   Extract(False, 0)
+                   Ui.Password = "secret"
+                   Dim target As String = Extract(False, 1, byDoubleClick:=True)
+                   Assert.Equal(Ui.Sample(900, 200), File.ReadAllBytes(Path.Combine(target, "b.doc")))
+                   Assert.Equal({"a.dat", "docs"}, Names)
+                   Assert.DoesNotContain("b.doc.veil", Text.Encoding.Default.GetString(File.ReadAllBytes(carrier)))
+                   Assert.Equal(2, Global.Veil.Veil.ReadRegE())
                End Sub)
     End Sub
 End Class
