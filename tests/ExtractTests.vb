@@ -33,7 +33,7 @@ Public Class ExtractTests
         v.lstEFile.ClearSelected()
         v.lstEFile.SetSelected(selected, True)
         If byDoubleClick Then
-            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(v.lstEFile, {EventArgs.Empty})
+            Ui.Click(v.lstEFile, twice:=True)
         Else
             v.btnExtract.PerformClick()
         End If

@@ -229,9 +229,9 @@ Friend Module Ui
         Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Controls(c)))
     End Function
 
-    ''' <summary>Clicks the control, as a user would, through its own Click handlers.</summary>
-    Public Sub Click(ByVal target As Control)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
+    ''' <summary>Clicks (or double-clicks) the control, as a user would, through its own handlers.</summary>
+    Public Sub Click(ByVal target As Control, Optional ByVal twice As Boolean = False)
+        GetType(Control).GetMethod(If(twice, "OnDoubleClick", "OnClick"), Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
     End Sub
 
     ''' <summary>
